@@ -1,0 +1,52 @@
+Partial Class FormSikakuana
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtSpeed2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents txtFeed2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents txtYoko As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtTate As System.Windows.Forms.TextBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents txtCornerR As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txtRH As System.Windows.Forms.TextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents txtFH As System.Windows.Forms.TextBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtZFchange As System.Windows.Forms.TextBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents rbnLeft As System.Windows.Forms.RadioButton
+    Friend WithEvents rbnCnt As System.Windows.Forms.RadioButton
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents LblDia2 As System.Windows.Forms.Label
+    Friend WithEvents txtFile3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents BtnDisp2 As System.Windows.Forms.Button
+    Friend WithEvents btnInsert As System.Windows.Forms.Button
+    Friend WithEvents btnEditF As System.Windows.Forms.Button
+    Friend WithEvents btnEditR As System.Windows.Forms.Button
+    Friend WithEvents btnEditC As System.Windows.Forms.Button
+    Friend WithEvents BtnTimeS As System.Windows.Forms.Button
+    Friend WithEvents BtnTimeA As System.Windows.Forms.Button
+    Friend WithEvents btnWrite As System.Windows.Forms.Button
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents TextA As System.Windows.Forms.TextBox
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents BtnSet As System.Windows.Forms.Button
+    Friend WithEvents RbnDeepNo As System.Windows.Forms.RadioButton
+    Friend WithEvents RbnDeepYes As System.Windows.Forms.RadioButton
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents X As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Y As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Z As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Ang As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class
