@@ -161,7 +161,7 @@ Partial Public Class FormLcharacter
             ' Cancelling the dialog stops generation by returning False.
             If Tate >= CutterD * 1.5 And Yoko >= CutterD * 1.5 Then
                 SimaFlag = 1
-                If Dialog4kaku2.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
+                If Dialog4kaku.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                     If English = True Then
                         MsgBox("Cancel the NC Data Making.", , "Warning!")
                     Else

@@ -4,7 +4,7 @@ Partial Public Class FormSikakuana2
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
         Dim data As String
         Dim strFilePath As String
-        Dim Pmd0(8) As Double
+        Dim Pmd0(9) As Double
         Try
             If rbnUnit1.Checked = True Then
                 CommonModule.DataUnit = 1

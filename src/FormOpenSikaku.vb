@@ -1,0 +1,7 @@
+''' <summary>
+''' The OPEN RECT window of the main menu. The program's source holds nothing of what it does, so it
+''' is a plain empty form that keeps the menu whole.
+''' </summary>
+Public Class FormOpenSikaku
+    Inherits System.Windows.Forms.Form
+End Class
