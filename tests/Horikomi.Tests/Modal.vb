@@ -23,6 +23,7 @@ Public Module Modal
     Public Function Run(ByVal action As Action, ByVal ParamArray answer() As Action(Of Form)) As List(Of Seen)
         Shown = New List(Of Seen)
         Answers = New Queue(Of Action(Of Form))(answer)
+        Handled = New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 20}
         AddHandler t.Tick, AddressOf Tick
         t.Start()
@@ -41,7 +42,29 @@ Public Module Modal
         Return seen.Where(Function(s) s.IsMessage).Select(Function(s) s.Text).ToList()
     End Function
 
+    ''' <summary>
+    ''' An answer that types path into a file dialog's file name box and clicks its Open/Save
+    ''' button. (Mono's FileName property keeps only the name, so the box is typed into.)
+    ''' </summary>
+    Public Function ChooseFile(ByVal dialog As FileDialog, ByVal path As String) As Action(Of Form)
+        Return Sub(d)
+                   Dim box = GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance)
+                   CType(box.GetValue(dialog), ComboBox).Text = path
+                   CType(d.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>An answer that picks path in a folder dialog.</summary>
+    Public Function ChooseFolder(ByVal dialog As FolderBrowserDialog, ByVal path As String) As Action(Of Form)
+        Return Sub(d)
+                   dialog.SelectedPath = path
+                   d.DialogResult = DialogResult.OK
+               End Sub
+    End Function
+
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        ' A common dialog keeps its window between showings: it is answered again once hidden.
+        Handled.RemoveWhere(Function(h) Not h.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Modal OrElse Not f.Visible OrElse Handled.Contains(f) Then Continue For
             Handled.Add(f)
@@ -51,10 +74,11 @@ Public Module Modal
                 f.DialogResult = MessageAnswer
             Else
                 Shown.Add(New Seen With {.Window = f, .Text = f.Text})
+                ' The answer runs after this tick, so that the windows it opens are answered too.
                 If Answers.Count > 0 Then
-                    Answers.Dequeue()(f)
+                    f.BeginInvoke(Answers.Dequeue(), f)
                 Else
-                    f.Close()
+                    f.BeginInvoke(New Action(AddressOf f.Close))
                 End If
             End If
         Next
