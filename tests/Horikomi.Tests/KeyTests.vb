@@ -1,0 +1,174 @@
+Imports System.Text.RegularExpressions
+
+''' <summary>The KEYWAY window's jobs (FormKey, W1 to W11).</summary>
+Public Class KeyTests
+    Implements IDisposable
+
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "keytest" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Curdr = Application.StartupPath
+        Clean()
+        Directory.CreateDirectory(Dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Clean()
+        Directory.Delete(Dir, True)
+    End Sub
+
+    Private Sub Clean()
+        For Each f As String In {"Keymizo.ini", "KeymizoData.ini"}
+            File.Delete(Path.Combine(Curdr, f))
+        Next
+        English = False
+    End Sub
+
+    Private Function Open() As FormKey
+        Dim f As New FormKey
+        Modal.Run(Sub() f.Show())
+        Return f
+    End Function
+
+    ' Valid entries: width 40, length 10 (slot ends R5), R-r 1, tools 6 and 8, and two rows,
+    ' the second turned by 90 degrees.
+    Private Sub Fill(ByVal f As FormKey)
+        For Each t In {Tuple.Create(f.txtDia, "6"), Tuple.Create(f.txtD, "11"), Tuple.Create(f.txtPitch, "1"),
+                       Tuple.Create(f.txtFeed, "300"), Tuple.Create(f.txtSpeed, "1200"), Tuple.Create(f.txtDia2, "8"),
+                       Tuple.Create(f.txtD2, "12"), Tuple.Create(f.txtKaisu, "2"), Tuple.Create(f.txtFeed2, "200"),
+                       Tuple.Create(f.txtSpeed2, "1500"), Tuple.Create(f.txtZrapid, "50"), Tuple.Create(f.txtZFeed, "80"),
+                       Tuple.Create(f.txtRr, "1"), Tuple.Create(f.txtZFchange, "2"), Tuple.Create(f.txtRH, "2"),
+                       Tuple.Create(f.txtFH, "2.5"), Tuple.Create(f.txtYoko, "40"), Tuple.Create(f.txtTate, "10"),
+                       Tuple.Create(f.txtDir, Dir), Tuple.Create(f.txtFile, "r.nc"), Tuple.Create(f.txtFile2, "f.nc"),
+                       Tuple.Create(f.txtFile3, "c.nc")}
+            t.Item1.Text = t.Item2
+        Next
+        f.DataGridView1.Rows.Clear()
+        f.DataGridView1.Rows.Add(10.0, 20.0, -1.0, 0.0)
+        f.DataGridView1.Rows.Add(50.0, 60.0, -2.0, 90.0)
+    End Sub
+
+    Private Function Grid(ByVal f As FormKey) As List(Of String)
+        Dim rows As New List(Of String)
+        For i As Integer = 0 To f.DataGridView1.RowCount - 1
+            If f.DataGridView1.Rows(i).IsNewRow Then Continue For
+            rows.Add(String.Join(" ", Enumerable.Range(0, 4).Select(Function(c) CStr(f.DataGridView1(c, i).Value))))
+        Next
+        Return rows
+    End Function
+
+    <Fact>
+    Public Sub W1_ClosingSavesAndOpeningRestoresWithEnglishCaptions()
+        Dim f = Open()
+        Fill(f)
+        f.rbnLeft.Checked = True
+        f.rbnG01.Checked = True
+        f.rbnUnit1000.Checked = True
+        f.rbnNC.Checked = True
+        f.RdoBtnYes.Checked = True
+        Modal.Run(Sub() f.Close())
+        Assert.Equal({"10 20 -1 0", "50 60 -2 90"}, File.ReadAllLines(Path.Combine(Curdr, "KeymizoData.ini")))
+
+        English = True
+        Dim g = Open()
+        Assert.Equal("40", g.txtYoko.Text)
+        Assert.Equal("2.5", g.txtFH.Text)
+        Assert.Equal("c.nc", g.txtFile3.Text)
+        Assert.Equal(Dir, g.txtDir.Text)
+        Assert.True(g.rbnLeft.Checked And g.rbnG01.Checked And g.rbnUnit1000.Checked And g.rbnNC.Checked And g.RdoBtnYes.Checked)
+        Assert.Equal({"10 20 -1 0", "50 60 -2 90"}, Grid(g))
+        Assert.Equal("KEYWAY (OFFSET G41)", g.Text)
+        Assert.Equal("START", g.btnExe.Text)
+        Assert.Equal("Angle", g.DataGridView1.Columns(3).HeaderText)
+        Modal.Run(Sub() g.Close())
+    End Sub
+
+    ' Per block of moves ("(----  NO n  ----)"): the extent of the compensated contour (end points
+    ' and the full circles of its arcs) and the lowest Z, as {minX, maxX, minY, maxY, minZ}.
+    Private Function Blocks(ByVal name As String) As List(Of Double())
+        Dim list As New List(Of Double())
+        Dim b() As Double = Nothing
+        Dim x, y As Double, comp As Boolean
+        For Each l In File.ReadAllLines(Path.Combine(Dir, name))
+            If l.StartsWith("(----  NO") Then b = {1000, -1000, 1000, -1000, 1000} : list.Add(b)
+            If b Is Nothing OrElse l.StartsWith("(") Then Continue For
+            Dim w As New Dictionary(Of String, Double)
+            For Each m As Match In Regex.Matches(l, "([XYZIJ])(-?[0-9.]+)")
+                w(m.Groups(1).Value) = CDbl(m.Groups(2).Value)
+            Next
+            Dim x0 = x, y0 = y
+            If w.ContainsKey("X") Then x = w("X")
+            If w.ContainsKey("Y") Then y = w("Y")
+            If w.ContainsKey("Z") Then b(4) = Math.Min(b(4), w("Z"))
+            If l.Contains("G41") Then comp = True
+            If l.Contains("G40") Then comp = False
+            If Not comp Then Continue For
+            Dim pts As New List(Of Double()) From {New Double() {x, y, 0}}
+            If l.StartsWith("G03") Then pts.Add({x0 + w("I"), y0 + w("J"), Math.Sqrt(w("I") ^ 2 + w("J") ^ 2)})
+            For Each p In pts
+                b(0) = Math.Min(b(0), Math.Round(p(0) - p(2), 3)) : b(1) = Math.Max(b(1), Math.Round(p(0) + p(2), 3))
+                b(2) = Math.Min(b(2), Math.Round(p(1) - p(2), 3)) : b(3) = Math.Max(b(3), Math.Round(p(1) + p(2), 3))
+            Next
+        Next
+        Return list
+    End Function
+
+    ' Width 40 and length 10 at X10 Y20 reach X -10 to 30, Y 15 to 25; turned by 90 at X50 Y60,
+    ' X 45 to 55, Y 40 to 80. Roughing goes RoughH 2 below Z, finishing FinishH 2.5, the check
+    ' stays at Z.
+    Private Sub CheckFiles()
+        Assert.Equal({New Double() {-10, 30, 15, 25, -3}, New Double() {45, 55, 40, 80, -4}}, Blocks("r.nc"))
+        Assert.Equal({New Double() {-10, 30, 15, 25, -3.5}, New Double() {45, 55, 40, 80, -4.5}}, Blocks("f.nc"))
+        Assert.Equal({New Double() {-10, 30, 15, 25, -1}, New Double() {45, 55, 40, 80, -2}}, Blocks("c.nc"))
+        For Each t In {Tuple.Create("r.nc", "(TOOL 6.00 PAI  D11)", "S1200", "F300"),
+                       Tuple.Create("f.nc", "(TOOL 8.00 PAI  D12)", "S1500", "F200"),
+                       Tuple.Create("c.nc", "(TOOL 6.00 PAI  D11)", "S1200", "F300")}
+            Dim lines = File.ReadAllLines(Path.Combine(Dir, t.Item1))
+            Assert.Contains(t.Item2, lines) : Assert.Contains(t.Item3, lines) : Assert.Contains(t.Item4, lines)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub W3_StartWritesTheThreeFilesFollowingTheSizes()
+        Dim f = Open()
+        Fill(f)
+        Assert.Equal({"データは 2 行です。", "完了！"}, Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick())))
+        CheckFiles()
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub StartFromTheLeftEndHelicalWithG01DownGivesTheSameOutline()
+        Dim f = Open()
+        Fill(f)
+        f.rbnLeft.Checked = True : f.rbnHerical.Checked = True : f.rbnG01.Checked = True
+        Modal.Run(Sub() f.btnExe.PerformClick())
+        CheckFiles()
+        Assert.Contains("G01Z1.000F80", File.ReadAllLines(Path.Combine(Dir, "r.nc")))
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub BlankOrNegativeEntryGivesItsMessageAndWritesNothing()
+        Dim f = Open()
+        For Each t In {Tuple.Create("txtFeed", "", "空白のデータがあります。水色以外の空白部分を入力してください。"),
+                       Tuple.Create("txtDia", "-6", "直径が入っていないか、マイナス値が入っています。"),
+                       Tuple.Create("txtPitch", "-1", "切込ピッチが０かマイナスです。"),
+                       Tuple.Create("txtD", "-11", "オフセットＤ、送り速度　または　回転数が０か、マイナス値が入っています。"),
+                       Tuple.Create("txtKaisu", "-2", "切削回数が０かマイナスです。"),
+                       Tuple.Create("txtSpeed2", "-1500", "仕上げオフセットＤ、送り速度　または　回転数が０か、マイナス値が入っています。"),
+                       Tuple.Create("txtZrapid", "-50", "早送り高さに、マイナス値が入っています。"),
+                       Tuple.Create("txtZFchange", "-2", "切削送り高さに、マイナス値が入っています。"),
+                       Tuple.Create("txtRr", "-1", "コーナーＲ（縦幅／２）とアプローチ円の半径の差に、マイナス値が入っています。"),
+                       Tuple.Create("txtTate", "-10", "横幅、縦幅に０か、マイナス値が入っています。"),
+                       Tuple.Create("txtRH", "-2", "荒取り高さが０か、マイナス値が入っています。"),
+                       Tuple.Create("txtDir", "", "ディレクトリまたはファイル名がありません。")}
+            Fill(f)
+            f.Controls.Find(t.Item1, True)(0).Text = t.Item2
+            Assert.Equal({t.Item3}, Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick())))
+            Assert.Empty(Directory.GetFiles(Dir))
+        Next
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+End Class
