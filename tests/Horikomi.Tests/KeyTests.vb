@@ -171,4 +171,105 @@ Public Class KeyTests
         Modal.Run(Sub() f.Close())
     End Sub
 
+    <Fact>
+    Public Sub W2_FolderButtonPutsTheChosenFolder()
+        Dim f = Open()
+        Modal.Run(Sub() f.btnSelect.PerformClick(), Modal.ChooseFolder(f.FolderBrowserDialog1, Dir))
+        Assert.Equal(Dir, f.txtDir.Text)
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub W6_ReadFillsTheGridFromNumbersOrNcWordsWithTheUnit()
+        Dim f = Open()
+        Dim data = Path.Combine(Dir, "d.txt")
+        File.WriteAllLines(data, {"1000 2000 -100 0", "", "(COMMENT)", "1.5 2.5 -2. 90."})
+        f.rbnNoNC.Checked = True : f.rbnUnit100.Checked = True
+        Assert.Equal({"2 件読み込みました。"}, Modal.Messages(Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, data))))
+        Assert.Equal({"10 20 -1 0", "1.5 2.5 -2 90"}, Grid(f))
+        f.btnClear.PerformClick()
+        File.WriteAllLines(data, {"%", "(KEY DATA)", "G00X12500Y-3000Z0", "", "G01X1.5Y2000Z-1.A90000F300"})
+        f.rbnNC.Checked = True : f.rbnUnit1000.Checked = True
+        Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, data))
+        Assert.Equal({"12.5 -3 0 0", "1.5 2 -1 90"}, Grid(f))
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub W7_WriteGivesAFileThatReadsBackTheSame()
+        Dim f = Open()
+        Fill(f)
+        f.DataGridView1(0, 0).Value = 12.5
+        Dim rows = Grid(f)
+        Dim data = Path.Combine(Dir, "w.txt")
+        Modal.Run(Sub() f.btnWrite.PerformClick(), Modal.ChooseFile(f.SaveFileDialog1, data))
+        f.btnClear.PerformClick()
+        f.rbnNoNC.Checked = True : f.rbnUnit1.Checked = True
+        Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, data))
+        Assert.Equal(rows, Grid(f))
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub W8_InputPutsZAndAIntoEveryRow()
+        Dim f = Open()
+        Fill(f)
+        Assert.Equal({"入力する値がありません。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
+        f.TextZ.Text = "-3" : f.TextA.Text = "45"
+        Assert.Equal({"データは 2 行です。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
+        Assert.Equal({"10 20 -3 45", "50 60 -3 45"}, Grid(f))
+        f.TextZ.Text = "-4" : f.TextA.Text = ""
+        Modal.Run(Sub() f.btnInputZ.PerformClick())
+        Assert.Equal({"10 20 -4 45", "50 60 -4 45"}, Grid(f))
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub W9_InsertPutsARowAboveAndClearEmpties()
+        Dim f = Open()
+        Fill(f)
+        f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
+        f.btnInsert.PerformClick()
+        Assert.Equal({"10 20 -1 0", "0   ", "50 60 -2 90"}, Grid(f))
+        f.btnClear.PerformClick()
+        Assert.Empty(Grid(f))
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub W10_EditButtonsStartTheEditorWithTheFile()
+        Dim editor = UseEditor
+        Dim args = Path.Combine(Dir, "args.txt")
+        UseEditor = Path.Combine(Dir, "ed.sh")
+        File.WriteAllText(UseEditor, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> " & args & vbLf)
+        Process.Start("chmod", "+x " & UseEditor).WaitForExit()
+        Try
+            Dim f = Open()
+            Fill(f)
+            Dim n = 0
+            For Each b In {f.btnEditR, f.btnEditF, f.btnEditC}
+                b.PerformClick()
+                n += 1
+                For i = 1 To 100
+                    If File.Exists(args) AndAlso File.ReadAllLines(args).Length = n Then Exit For
+                    Threading.Thread.Sleep(50)
+                Next
+            Next
+            Assert.Equal({Dir & "\r.nc", Dir & "\f.nc", Dir & "\c.nc"}, File.ReadAllLines(args))
+            f.txtFile2.Text = ""
+            Assert.Equal({"ディレクトリとファイル名を埋めてください。"}, Modal.Messages(Modal.Run(Sub() f.btnEditF.PerformClick())))
+            Modal.Run(Sub() f.Close())
+        Finally
+            UseEditor = editor
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub W11_CancelClosesAndSaves()
+        Dim f = Open()
+        Modal.Run(Sub() f.btnCancel.PerformClick())
+        Assert.True(f.IsDisposed)
+        Assert.True(File.Exists(Path.Combine(Curdr, "Keymizo.ini")))
+    End Sub
+
 End Class
