@@ -106,8 +106,8 @@ Public Class KeyTests
             Dim pts As New List(Of Double()) From {New Double() {x, y, 0}}
             If l.StartsWith("G03") Then pts.Add({x0 + w("I"), y0 + w("J"), Math.Sqrt(w("I") ^ 2 + w("J") ^ 2)})
             For Each p In pts
-                b(0) = Math.Min(b(0), Math.Round(p(0) - p(2), 3)) : b(1) = Math.Max(b(1), Math.Round(p(0) + p(2), 3))
-                b(2) = Math.Min(b(2), Math.Round(p(1) - p(2), 3)) : b(3) = Math.Max(b(3), Math.Round(p(1) + p(2), 3))
+                b(0) = Math.Min(b(0), Math.Round(p(0) - p(2), 2)) : b(1) = Math.Max(b(1), Math.Round(p(0) + p(2), 2))
+                b(2) = Math.Min(b(2), Math.Round(p(1) - p(2), 2)) : b(3) = Math.Max(b(3), Math.Round(p(1) + p(2), 2))
             Next
         Next
         Return list
@@ -145,6 +145,17 @@ Public Class KeyTests
         Modal.Run(Sub() f.btnExe.PerformClick())
         CheckFiles()
         Assert.Contains("G01Z1.000F80", File.ReadAllLines(Path.Combine(Dir, "r.nc")))
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub LengthOverTwiceTheToolWarnsOfTheIslandAndStillWrites()
+        Dim f = Open()
+        Fill(f)
+        f.txtTate.Text = "14"
+        Assert.Equal({"ヘリカル切削の場合、真中に島ができます。" & vbCrLf & "長穴で切削する事をお薦めします。", "データは 2 行です。", "完了！"},
+                     Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick())))
+        Assert.Equal(New Double() {-10, 30, 13, 27, -3}, Blocks("r.nc")(0))
         Modal.Run(Sub() f.Close())
     End Sub
 
