@@ -2,7 +2,7 @@ Imports System.Drawing.Drawing2D
 
 ''' <summary>
 ''' Draws in XY, scaled to fit Area1's extent and the path, the outline from Curdr\File9 and the
-''' moves ncplotC kept: rapid moves dashed, cutting moves and arcs solid, and a circle of the tool
+''' moves ncplotC kept: the outline wide in black under the path, rapid moves dashed, cutting moves and arcs solid, and a circle of the tool
 ''' radius at the end of each cutting move. Made before ncplotC runs, so it reads both on Load.
 ''' </summary>
 Public Class FormGraphCircle
@@ -80,8 +80,8 @@ Public Class FormGraphCircle
         X0 = 20 + (w - (xb - xa) * Sc) / 2 - xa * Sc
         Y0 = 20 + (h - (yb - ya) * Sc) / 2 + yb * Sc
 
-        Using pShape As New Pen(Color.Black), pCut As New Pen(Color.Red), pRapid As New Pen(Color.Blue), pTool As New Pen(Color.Green)
-            pRapid.DashStyle = DashStyle.Dash
+        Using pShape As New Pen(Color.Black, 3), pCut As New Pen(Color.Red), pRapid As New Pen(Color.Blue), pTool As New Pen(Color.Green)
+            pRapid.DashPattern = New Single() {6, 4}
             For Each m As DispModule.NcMove In Outline
                 DrawMove(g, pShape, m)
             Next
