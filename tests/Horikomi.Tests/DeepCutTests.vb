@@ -149,12 +149,11 @@ Public Class DeepCutTests
     Public Sub DepthZeroOrElevenLinesGiveTheirMessageAndNothingIsStored(ByVal win As String)
         DepthPich = 2 : Zup = 1 : ZUpFlag = 0 : DwellFlag = 0 : ListCount = 0
         Using f = Open(win)
-            ' Posted, so that the message boxes open outside Modal's timer tick and get answered.
-            Dim seen = SetDeep(f, Sub(d) d.BeginInvoke(Sub()
-                                                          Fill("0", 1, "M01")(d)
-                                                          Fill("2", 1, String.Join(vbCrLf, Enumerable.Repeat("M01", 11)))(d)
-                                                          DirectCast(d, FormDeepSet).btnCancel.PerformClick()
-                                                      End Sub))
+            Dim seen = SetDeep(f, Sub(d)
+                                      Fill("0", 1, "M01")(d)
+                                      Fill("2", 1, String.Join(vbCrLf, Enumerable.Repeat("M01", 11)))(d)
+                                      DirectCast(d, FormDeepSet).btnCancel.PerformClick()
+                                  End Sub)
             Assert.Equal({"１回の切込み深さが０か、マイナス値が入っています。", "挿入する行は 10 行までです。"}, Modal.Messages(seen))
             Modal.Run(Sub() f.Close())
         End Using
