@@ -157,12 +157,8 @@ Public Class DrawTimeTests
         Dim kinds As New List(Of Integer)
         Using d As New FormNCdisp
             Modal.Run(Sub() d.Show())
-            ' Mono's file dialog: both names typed in its file name box, then Open.
-            Modal.Run(Sub() d.btnAdd.PerformClick(),
-                      Sub(w)
-                          w.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = """" & a & """ """ & b & """"
-                          w.Controls.OfType(Of Button)().First(Function(c) c.Text = "Open").PerformClick()
-                      End Sub)
+            ' Both names typed in the file dialog's name box, as its Multiselect takes them.
+            Modal.Run(Sub() d.btnAdd.PerformClick(), Modal.ChooseFile(d.OpenFileDialog1, """" & a & """ """ & b & """"))
             Assert.Equal({a, b}, d.ListBox1.Items.Cast(Of String)())
             Dim seen = Modal.Run(Sub() d.btnDisp.PerformClick(), Sub(w)
                                                                      kinds.AddRange(NcMoves.Select(Function(m) m.Kind))
