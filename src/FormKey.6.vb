@@ -296,9 +296,7 @@ Partial Public Class FormKey
         If analysis(0) = False Then
             Exit Sub
         End If
-        ' FilePath is only set in btnEditR_Click, so the estimate uses the path from the last Edit
-        ' click, not the current text boxes. Before any such click it is Nothing and File.Exists
-        ' returns False.
+        ' analysis(0) has just set FilePath from the current text boxes.
         If File.Exists(FilePath) = False Then
             If English Then
                 MessageBox.Show("There is no Roughing NC file.", "Confirmation")
@@ -332,7 +330,7 @@ Partial Public Class FormKey
         If analysis(0) = False Then
             Exit Sub
         End If
-        ' FilePath2 is only set in btnEditF_Click, so the same rule applies here.
+        ' FilePath2 likewise comes from analysis(0).
         If File.Exists(FilePath2) = False Then
             If English Then
                 MessageBox.Show("There is no Finish NC file.", "Confirmation")

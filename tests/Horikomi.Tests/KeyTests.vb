@@ -283,4 +283,46 @@ Public Class KeyTests
         Assert.True(File.Exists(Path.Combine(Curdr, "Keymizo.ini")))
     End Sub
 
+    <Fact>
+    Public Sub W4_DrawButtonsShowTheFilesWithTheOutline()
+        Dim f = Open()
+        Fill(f)
+        Assert.Equal({"荒取りファイル名が存在しません。"}, Modal.Messages(Modal.Run(Sub() f.BtnDisp.PerformClick())))
+        Modal.Run(Sub() f.btnExe.PerformClick())
+        For Each t In {Tuple.Create(f.BtnDisp, 3.0), Tuple.Create(f.BtnDisp2, 4.0), Tuple.Create(f.btnKakunin, 3.0)}
+            Dim seen = Modal.Run(Sub() t.Item1.PerformClick())
+            Assert.Equal(1, seen.Where(Function(s) TypeOf s.Window Is FormGraphCircle).Count())
+            Assert.All(NcMoves, Sub(m) Assert.Equal(t.Item2, m.R))
+            Dim cut = NcMoves.Where(Function(m) m.Kind <> 0).ToList()
+            Assert.Equal({-5.0, 55.0, 15.0, 75.0}, {cut.Min(Function(m) m.X2), cut.Max(Function(m) m.X2), cut.Min(Function(m) m.Y2), cut.Max(Function(m) m.Y2)})
+        Next
+        ' The outline of row 1: its left end arc from the top to the bottom about X-5 Y20.
+        Assert.Contains("-5 20 5 3 -5 25 -1 -5 15 -1", File.ReadAllLines(Path.Combine(Curdr, "File9")))
+        File.AppendAllText(Path.Combine(Dir, "c.nc"), "G91X1." & vbCrLf)
+        Assert.Equal({"エラーがあるので描画できません。"}, Modal.Messages(Modal.Run(Sub() f.btnKakunin.PerformClick())))
+        Modal.Run(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub W5_TimeButtonsShowTheTimeOfTheirFiles()
+        Dim f = Open()
+        Fill(f)
+        Assert.Equal({"仕上ＮＣファイル名が存在しません。"}, Modal.Messages(Modal.Run(Sub() f.BtnTimeS.PerformClick())))
+        Modal.Run(Sub() f.btnExe.PerformClick())
+        File.WriteAllLines(Path.Combine(Dir, "f.nc"), {"%", "G01X100.F100", "%"})
+        Dim shown As New List(Of String)
+        For Each b In {f.BtnTimeA, f.BtnTimeS}
+            Modal.Run(Sub() b.PerformClick(),
+                      Sub(w)
+                          Dim t = DirectCast(w, FormNcTime)
+                          shown.AddRange({t.LblFile.Text, t.LblTotal.Text})
+                          w.Close()
+                      End Sub)
+        Next
+        Assert.Equal("r.nc", shown(0))
+        Assert.NotEqual("0:00:00", shown(1))
+        Assert.Equal({"f.nc", "0:01:00"}, shown.Skip(2))
+        Modal.Run(Sub() f.Close())
+    End Sub
+
 End Class
