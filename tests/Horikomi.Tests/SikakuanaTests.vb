@@ -1,0 +1,184 @@
+Imports System.Globalization
+Imports System.Text.RegularExpressions
+
+''' <summary>The RECTANGLE window (FormSikakuana): jobs W1 to W3, W6 to W11 and the island dialog D1.</summary>
+Public Class SikakuanaTests
+    Implements IDisposable
+
+    Private ReadOnly Inis As String() = {"Shikaku.ini", "ShikakuData.ini"}
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "sikaku" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Curdr = Application.StartupPath
+        For Each f As String In Inis
+            File.Delete(Path.Combine(Curdr, f))
+        Next
+        English = False
+        Directory.CreateDirectory(Dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As String In Inis
+            File.Delete(Path.Combine(Curdr, f))
+        Next
+        English = False
+        Directory.Delete(Dir, True)
+    End Sub
+
+    Private Function Open() As FormSikakuana
+        Dim f As New FormSikakuana
+        Modal.Run(Sub() f.Show())
+        Return f
+    End Function
+
+    ' A 40 (Yoko, along X) by 30 (Tate, along Y) pocket with corner R 5, an 8 mm tool, and two rows.
+    Private Sub Fill(ByVal f As FormSikakuana)
+        f.txtDia.Text = "8" : f.txtD.Text = "1" : f.txtPitch.Text = "2" : f.txtFeed.Text = "300" : f.txtSpeed.Text = "2000"
+        f.txtD2.Text = "2" : f.txtKaisu.Text = "1" : f.txtFeed2.Text = "200" : f.txtSpeed2.Text = "3000"
+        f.txtZrapid.Text = "50" : f.txtRr.Text = "1" : f.txtZFchange.Text = "2" : f.txtRH.Text = "5" : f.txtFH.Text = "6"
+        f.txtYoko.Text = "40" : f.txtTate.Text = "30" : f.txtCornerR.Text = "5"
+        f.rbnG00.Checked = True : f.rbnPitch.Checked = True : f.rbnCnt.Checked = True : f.RbnDeepNo.Checked = True
+        f.txtDir.Text = Dir : f.txtFile.Text = "r.nc" : f.txtFile2.Text = "f.nc" : f.txtFile3.Text = "c.nc"
+        f.DataGridView1.Rows.Clear()
+        f.DataGridView1.Rows.Add(10, 20, 0, 0)
+        f.DataGridView1.Rows.Add(100, 50, -1, 90)
+    End Sub
+
+    Private Function Nc(ByVal name As String) As String
+        Return Path.Combine(Dir, name)
+    End Function
+
+    ' For each row's block of an NC file: X min, X max, Y min, Y max and lowest Z of its G01/G03 moves.
+    Private Shared Function Blocks(ByVal file As String) As List(Of Double())
+        Dim result As New List(Of Double())
+        For Each line As String In IO.File.ReadAllLines(file)
+            If line.StartsWith("(----  NO") Then
+                result.Add({Double.MaxValue, Double.MinValue, Double.MaxValue, Double.MinValue, Double.MaxValue})
+            ElseIf result.Count > 0 AndAlso (line.StartsWith("G01") Or line.StartsWith("G03")) Then
+                Dim b As Double() = result.Last()
+                For Each m As Match In Regex.Matches(line, "([XYZ])(-?[0-9.]+)")
+                    Dim v As Double = Double.Parse(m.Groups(2).Value, CultureInfo.InvariantCulture)
+                    Dim k As Integer = "XYZ".IndexOf(m.Groups(1).Value) * 2
+                    b(k) = Math.Min(b(k), v)
+                    If k < 4 Then b(k + 1) = Math.Max(b(k + 1), v)
+                Next
+            End If
+        Next
+        Return result
+    End Function
+
+    Private Function Rows(ByVal f As FormSikakuana) As List(Of String)
+        Return f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub W1_ClosingSavesAndOpeningRestoresInEnglish()
+        Dim f = Open()
+        Fill(f)
+        Modal.Run(Sub() f.Close())
+        Assert.Equal({"10 20 0 0", "100 50 -1 90"}, File.ReadAllLines(Path.Combine(Curdr, "ShikakuData.ini")))
+        English = True
+        Using g = Open()
+            Assert.Equal("40", g.txtYoko.Text)
+            Assert.Equal("30", g.txtTate.Text)
+            Assert.Equal(Dir, g.txtDir.Text)
+            Assert.True(g.rbnG00.Checked)
+            Assert.Equal({"10 20 0 0", "100 50 -1 90"}, Rows(g))
+            Assert.Equal("RECTANGLE (OFFSET G41)", g.Text)
+            Assert.Equal("START", g.btnExe.Text)
+            Assert.Equal("Width", g.Label33.Text)
+            Modal.Run(Sub() g.Close())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub W2_FolderButtonFillsTheFolderBox()
+        Using f = Open()
+            Modal.Run(Sub() f.btnSelect.PerformClick(), Modal.ChooseFolder(f.FolderBrowserDialog1, Dir))
+            Assert.Equal(Dir, f.txtDir.Text)
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub W3_StartWritesRoughingFinishingAndCheckPerRow()
+        Using f = Open()
+            Fill(f)
+            Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(),
+                                 Sub(d)
+                                     Dim k = CType(d, Dialog4kaku)
+                                     k.RbtnSoto.Checked = True
+                                     k.OK_Button.PerformClick()
+                                 End Sub)
+            Assert.IsType(Of Dialog4kaku)(seen(0).Window)
+            Assert.Equal({"データは 2 行です。", "完了！"}, Modal.Messages(seen))
+            ' Z min: roughing at Z - 5 (roughing height), finishing at Z - 6, check at Z.
+            For Each c In {New With {.File = "r.nc", .Depth = 5.0}, New With {.File = "f.nc", .Depth = 6.0}, New With {.File = "c.nc", .Depth = 0.0}}
+                Dim b = Blocks(Nc(c.File))
+                Assert.Equal(2, b.Count)
+                Assert.Equal(New Double() {-10, 30, 5, 35, -c.Depth}, b(0))
+                Assert.Equal(New Double() {85, 115, 30, 70, -1 - c.Depth}, b(1))
+            Next
+            Dim r = File.ReadAllLines(Nc("r.nc")), fi = File.ReadAllLines(Nc("f.nc")), ch = File.ReadAllLines(Nc("c.nc"))
+            Assert.Contains("(TOOL 8.00 PAI  D1)", r)
+            Assert.Contains("S2000", r)
+            Assert.Contains("F300", r)
+            Assert.Contains("(TOOL 8.00 PAI  D2)", fi)
+            Assert.Contains("S3000", fi)
+            Assert.Contains("F200", fi)
+            Assert.Contains("(TOOL 8.00 PAI  D1)", ch)
+            Assert.Contains("(WIDTH 40.000  LENGTH 30.000  CORNER 5.000 R)", r)
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub W3_BlankOrNegativeEntryGivesItsMessageAndWritesNothing()
+        Using f = Open()
+            Fill(f)
+            f.txtRH.Text = ""
+            Assert.Equal({"空白のデータがあります。水色以外の空白部分を入力してください。"}, Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick())))
+            f.txtRH.Text = "5"
+            f.txtRr.Text = "-1"
+            Assert.Equal({"コーナーＲとアプローチ円の半径の差に、マイナス値が入っています。"}, Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick())))
+            f.txtRr.Text = "1"
+            f.txtYoko.Text = "10"
+            Assert.Equal({"横幅の直線が０か、マイナス値になります。"}, Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick())))
+            Assert.Empty(Directory.GetFiles(Dir))
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub D1_IslandDialogCancelStopsAndAllChecksTheWidth()
+        Using f = Open()
+            Fill(f)
+            Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), Sub(d) CType(d, Dialog4kaku).Cancel_Button.PerformClick())
+            Assert.Equal({"ＮＣデータの作成を中止します。"}, Modal.Messages(seen))
+            Assert.Empty(Directory.GetFiles(Dir))
+            Dim stillOpen As Boolean
+            seen = Modal.Run(Sub() f.btnExe.PerformClick(),
+                             Sub(d)
+                                 Dim k = CType(d, Dialog4kaku)
+                                 k.RbtnAll.Checked = True
+                                 k.RBtnCutAll.Checked = True
+                                 k.txt1stHaba.Text = "17" ' the tool is 8: 8 to 16 pass
+                                 k.txtStdHaba.Text = "4"
+                                 k.txtMaxHaba.Text = "6.4"
+                                 k.OK_Button.PerformClick()
+                                 stillOpen = k.Visible
+                                 k.txt1stHaba.Text = "12"
+                                 k.OK_Button.PerformClick()
+                             End Sub)
+            Assert.True(stillOpen)
+            Assert.Equal({"掘り込み幅は、工具径以上で、工具径の２倍以下にして下さい。", "データは 2 行です。", "完了！"}, Modal.Messages(seen))
+            ' The 15 mm from the wall to the 12 mm island takes two rings of 4.5 inside the outline.
+            Dim r = File.ReadAllLines(Nc("r.nc"))
+            Assert.Contains("(WIDTH 31.000  LENGTH 21.000  CORNER 5.000 R)", r)
+            Assert.Contains("(WIDTH 22.000  LENGTH 12.000  CORNER 5.000 R)", r)
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
+End Class
