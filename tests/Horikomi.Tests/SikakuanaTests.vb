@@ -44,6 +44,12 @@ Public Class SikakuanaTests
         f.DataGridView1.Rows.Add(100, 50, -1, 90)
     End Sub
 
+    ' Answers the island dialog with "Outside only".
+    Private Shared Sub OutsideOnly(ByVal d As Form)
+        CType(d, Dialog4kaku).RbtnSoto.Checked = True
+        CType(d, Dialog4kaku).OK_Button.PerformClick()
+    End Sub
+
     Private Function Nc(ByVal name As String) As String
         Return Path.Combine(Dir, name)
     End Function
@@ -105,12 +111,7 @@ Public Class SikakuanaTests
     Public Sub W3_StartWritesRoughingFinishingAndCheckPerRow()
         Using f = Open()
             Fill(f)
-            Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(),
-                                 Sub(d)
-                                     Dim k = CType(d, Dialog4kaku)
-                                     k.RbtnSoto.Checked = True
-                                     k.OK_Button.PerformClick()
-                                 End Sub)
+            Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
             Assert.IsType(Of Dialog4kaku)(seen(0).Window)
             Assert.Equal({"データは 2 行です。", "完了！"}, Modal.Messages(seen))
             ' Z min: roughing at Z - 5 (roughing height), finishing at Z - 6, check at Z.
@@ -151,6 +152,20 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
+    Public Sub W3_ExistingFileIsKeptWhenOverwriteIsCancelled()
+        Using f = Open()
+            Fill(f)
+            File.WriteAllText(Nc("f.nc"), "old")
+            Modal.MessageAnswer = DialogResult.Cancel
+            Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
+            Assert.Equal({"データは 2 行です。", "ファイル名が既に存在します。上書きしますか？"}, Modal.Messages(seen))
+            Assert.Equal({"f.nc"}, Directory.GetFiles(Dir).Select(Function(p) Path.GetFileName(p)))
+            Assert.Equal("old", File.ReadAllText(Nc("f.nc")))
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub D1_IslandDialogCancelStopsAndAllChecksTheWidth()
         Using f = Open()
             Fill(f)
@@ -179,6 +194,104 @@ Public Class SikakuanaTests
             Assert.Contains("(WIDTH 22.000  LENGTH 12.000  CORNER 5.000 R)", r)
             Modal.Run(Sub() f.Close())
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub W6_ReadFillsTheGridFromNumbersOrNcWords()
+        Using f = Open()
+            Dim plain = Nc("plain.txt"), words = Nc("words.nc")
+            File.WriteAllLines(plain, {"1 2 3 4", "", "(comment)", "5 6.5 -7 0", "8 9 10 45"})
+            File.WriteAllLines(words, {"%", "(HEAD)", "G00X12500Y-3000Z0", "M03", "G01X1.5Y2000Z-1."})
+            f.rbnNoNC.Checked = True
+            f.rbnUnit1.Checked = True
+            Dim seen = Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, plain))
+            Assert.Equal({"3 件読み込みました。"}, Modal.Messages(seen))
+            f.rbnNC.Checked = True
+            f.rbnUnit1000.Checked = True
+            Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, words))
+            Assert.Equal({"1 2 3 4", "5 6.5 -7 0", "8 9 10 45", "12.5 -3 0 0", "1.5 2 -1 0"}, Rows(f))
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub W7_WrittenGridReadsBackTheSame()
+        Using f = Open()
+            Fill(f)
+            f.DataGridView1.Rows.Add(-2.5, 0.25, 3, 0)
+            Dim file = Nc("grid.txt")
+            Modal.Run(Sub() f.btnWrite.PerformClick(), Modal.ChooseFile(f.SaveFileDialog1, file))
+            f.btnClear.PerformClick()
+            f.rbnNoNC.Checked = True
+            f.rbnUnit1.Checked = True
+            Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, file))
+            Assert.Equal({"10 20 0 0", "100 50 -1 90", "-2.5 0.25 3 0"}, Rows(f))
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub W8_InputPutsZAndAIntoEveryRow()
+        Using f = Open()
+            Fill(f)
+            f.TextZ.Text = "-2.5"
+            Assert.Equal({"データは 2 行です。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
+            Assert.Equal({"10 20 -2.5 0", "100 50 -2.5 90"}, Rows(f))
+            f.TextZ.Text = ""
+            f.TextA.Text = "30"
+            Modal.Run(Sub() f.btnInputZ.PerformClick())
+            Assert.Equal({"10 20 -2.5 30", "100 50 -2.5 30"}, Rows(f))
+            f.TextA.Text = ""
+            Assert.Equal({"入力する値がありません。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub W9_InsertPutsARowAboveTheCurrentOneAndClearEmpties()
+        Using f = Open()
+            Fill(f)
+            f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
+            f.btnInsert.PerformClick()
+            Assert.Equal({"10 20 0 0", "0   ", "100 50 -1 90"}, Rows(f))
+            f.btnClear.PerformClick()
+            Assert.Empty(Rows(f))
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub W10_EditButtonsStartTheEditorWithTheFilePath()
+        Dim script = Nc("editor.sh"), log = Nc("editor.log")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> " & log & vbLf)
+        Process.Start("chmod", "+x " & script).WaitForExit()
+        Dim keep = UseEditor
+        UseEditor = script
+        Try
+            Using f = Open()
+                Fill(f)
+                f.btnEditR.PerformClick()
+                f.btnEditF.PerformClick()
+                f.btnEditC.PerformClick()
+                Dim t = Date.Now
+                Do While (Not File.Exists(log) OrElse File.ReadAllLines(log).Length < 3) AndAlso Date.Now < t.AddSeconds(10)
+                    Threading.Thread.Sleep(100)
+                Loop
+                Assert.Equal({Dir & "\c.nc", Dir & "\f.nc", Dir & "\r.nc"}, File.ReadAllLines(log).OrderBy(Function(l) l))
+                f.txtFile.Text = ""
+                Assert.Equal({"ディレクトリとファイル名を埋めてください。"}, Modal.Messages(Modal.Run(Sub() f.btnEditR.PerformClick())))
+                Modal.Run(Sub() f.Close())
+            End Using
+        Finally
+            UseEditor = keep
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub W11_CancelClosesTheWindow()
+        Dim f = Open()
+        Modal.Run(Sub() f.btnCancel.PerformClick())
+        Assert.True(f.IsDisposed)
     End Sub
 
 End Class
