@@ -196,6 +196,24 @@ Public Class SikakuanaTests
         End Using
     End Sub
 
+    ' The drawing and the roughing time after Start, and a bad file, are in DrawTimeTests.
+    <Fact>
+    Public Sub W4_W5_DrawAndTimeButtonsNameTheMissingFileThenShowTheFinishingTime()
+        Using f = Open()
+            Fill(f)
+            Dim missing As New List(Of String)
+            For Each b In {f.BtnDisp, f.BtnDisp2, f.btnKakunin, f.BtnTimeA, f.BtnTimeS}
+                missing.AddRange(Modal.Messages(Modal.Run(Sub() b.PerformClick())))
+            Next
+            Assert.Equal({"荒取りファイル名が存在しません。", "仕上げファイル名が存在しません。", "確認ファイル名が存在しません。",
+                          "荒取りＮＣファイル名が存在しません。", "仕上ＮＣファイル名が存在しません。"}, missing)
+            Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
+            Dim seen = Modal.Run(Sub() f.BtnTimeS.PerformClick())
+            Assert.Equal("f.nc", DirectCast(Assert.Single(seen).Window, FormNcTime).LblFile.Text)
+            Modal.Run(Sub() f.Close())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub W6_ReadFillsTheGridFromNumbersOrNcWords()
         Using f = Open()
