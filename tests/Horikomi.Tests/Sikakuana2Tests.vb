@@ -1,0 +1,150 @@
+Imports System.Globalization
+Imports System.Text.RegularExpressions
+
+''' <summary>The RECTANGLE2 window (FormSikakuana2): jobs W1 to W3 and W6 to W11.</summary>
+Public Class Sikakuana2Tests
+    Implements IDisposable
+
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "sikaku2-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Inis As String() = {"Shikaku2.ini", "ShikakuData2.ini"}
+
+    ' Grid rows X Y Z A W H R E F: a 40 x 30 pocket with corner R 5 at X10 Y20, rough depth 5,
+    ' finish depth 6; a 40 x 20 one turned by 90 degrees at X-60 Y0 from Z-2.
+    Private Const Row1 As String = "10 20 0 0 40 30 5 5 6"
+    Private Const Row2 As String = "-60 0 -2 90 40 20 5 3 4"
+
+    Public Sub New()
+        Curdr = Application.StartupPath
+        For Each f As String In Inis
+            File.Delete(Path.Combine(Curdr, f))
+        Next
+        English = False
+        DeepMode = 0
+        Directory.CreateDirectory(Dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As String In Inis
+            File.Delete(Path.Combine(Curdr, f))
+        Next
+        English = False
+        Directory.Delete(Dir, True)
+    End Sub
+
+    ' Opens the window and fills every entry: tool 8 (D1, pitch 2, F200, S1000), finishing D2,
+    ' 1 lap, F150, S1200, rapid Z 50, R-r 1, feed height 2; files R.nc F.nc C.nc in Dir.
+    Private Function Open(ByVal ParamArray rows As String()) As FormSikakuana2
+        Dim f As New FormSikakuana2
+        Modal.Run(Sub() f.Show())
+        f.txtDia.Text = "8" : f.txtD.Text = "1" : f.txtPitch.Text = "2" : f.txtFeed.Text = "200" : f.txtSpeed.Text = "1000"
+        f.txtD2.Text = "2" : f.txtKaisu.Text = "1" : f.txtFeed2.Text = "150" : f.txtSpeed2.Text = "1200"
+        f.txtZrapid.Text = "50" : f.txtRr.Text = "1" : f.txtZFchange.Text = "2"
+        f.txtDir.Text = Dir : f.txtFile.Text = "R.nc" : f.txtFile2.Text = "F.nc" : f.txtFile3.Text = "C.nc"
+        For Each r As String In rows
+            f.DataGridView1.Rows.Add(r.Split(" "c).Select(Function(s) CObj(CDbl(s))).ToArray())
+        Next
+        Return f
+    End Function
+
+    Private Shared Sub Close(ByVal f As FormSikakuana2)
+        Modal.Run(Sub() f.Close())
+        f.Dispose()
+    End Sub
+
+    ' The grid's rows (not the new row) as text, values separated by spaces.
+    Private Shared Function Grid(ByVal f As FormSikakuana2) As String()
+        Return f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))).ToArray()
+    End Function
+
+    ' Answers the island dialog with "Outside only".
+    Private Shared Sub OutsideOnly(ByVal d As Form)
+        CType(d, Dialog4kaku).RbtnSoto.Checked = True
+        CType(d, Dialog4kaku).OK_Button.PerformClick()
+    End Sub
+
+    ' X min, X max, Y min, Y max of the moves in block n ("(----  NO n  ----)") of an NC file,
+    ' without the closing return to X0 Y0.
+    Private Function Extent(ByVal name As String, ByVal n As Integer) As Double()
+        Dim xs As New List(Of Double), ys As New List(Of Double)
+        Dim inside As Boolean = False
+        For Each l As String In File.ReadAllLines(Path.Combine(Dir, name))
+            If l.StartsWith("(----  NO ") Then inside = (l = "(----  NO " & n & "  ----)")
+            If Not inside OrElse Not l.StartsWith("G0") OrElse l = "G00X0Y0" Then Continue For
+            For Each m As Match In Regex.Matches(l, "([XY])(-?[0-9.]+)")
+                Dim v As Double = Double.Parse(m.Groups(2).Value, CultureInfo.InvariantCulture)
+                If m.Groups(1).Value = "X" Then xs.Add(v) Else ys.Add(v)
+            Next
+        Next
+        Return {xs.Min(), xs.Max(), ys.Min(), ys.Max()}
+    End Function
+
+    ' W1: closing saves Shikaku2.ini and ShikakuData2.ini; the next opening restores them, in English.
+    <Fact>
+    Public Sub ClosingSavesAndOpeningRestoresInEnglish()
+        Dim f = Open(Row1, Row2)
+        f.RdoBtnYes.Checked = True : f.rbnUnit1000.Checked = True : f.rbnNC.Checked = True
+        f.rbnHerical.Checked = True : f.rbnLeft.Checked = True
+        Assert.Empty(Modal.Run(Sub() f.Close()))
+        f.Dispose()
+        Assert.Equal({Row1, Row2}, File.ReadAllLines(Path.Combine(Curdr, "ShikakuData2.ini")))
+
+        English = True
+        Dim g As New FormSikakuana2
+        Assert.Empty(Modal.Run(Sub() g.Show()))
+        Assert.Equal({"8", "1", "2", "200", "1000", "2", "1", "150", "1200", "50", "1", "2", Dir, "R.nc", "F.nc", "C.nc"},
+                     {g.txtDia.Text, g.txtD.Text, g.txtPitch.Text, g.txtFeed.Text, g.txtSpeed.Text, g.txtD2.Text, g.txtKaisu.Text,
+                      g.txtFeed2.Text, g.txtSpeed2.Text, g.txtZrapid.Text, g.txtRr.Text, g.txtZFchange.Text,
+                      g.txtDir.Text, g.txtFile.Text, g.txtFile2.Text, g.txtFile3.Text})
+        Assert.True(g.RdoBtnYes.Checked And g.rbnUnit1000.Checked And g.rbnNC.Checked And g.rbnHerical.Checked And g.rbnLeft.Checked)
+        Assert.Equal({Row1, Row2}, Grid(g))
+        Assert.Equal("RECTANGLE2 (OFFSET G41)", g.Text)
+        Assert.Equal("START", g.btnExe.Text)
+        Assert.Equal("Width W", g.DataGridView1.Columns(4).HeaderText)
+        Close(g)
+    End Sub
+
+    ' W2: the folder button puts the chosen folder into the folder box.
+    <Fact>
+    Public Sub FolderButtonChoosesTheFolder()
+        Dim f = Open()
+        f.txtDir.Text = ""
+        Modal.Run(Sub() f.btnSelect.PerformClick(), Modal.ChooseFolder(f.FolderBrowserDialog1, Dir))
+        Assert.Equal(Dir, f.txtDir.Text)
+        Close(f)
+    End Sub
+
+    ' W3: Start writes the three files, one block per row, with the entered tool, feeds, speeds
+    ' and sizes; the pocket is centred on X Y, W along X, H along Y, and A turns it.
+    <Fact>
+    Public Sub StartWritesRoughingFinishingAndCheckFiles()
+        Dim f = Open(Row1, Row2)
+        Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
+        Assert.IsType(Of Dialog4kaku)(seen(0).Window)
+        Assert.Equal({"データは 2 行です。", "完了！"}, Modal.Messages(seen))
+        Close(f)
+
+        Dim r = File.ReadAllLines(Path.Combine(Dir, "R.nc"))
+        Dim fi = File.ReadAllLines(Path.Combine(Dir, "F.nc"))
+        Dim c = File.ReadAllLines(Path.Combine(Dir, "C.nc"))
+        For Each t In {r, fi, c}
+            Assert.Equal(2, t.Count(Function(l) l.StartsWith("(----  NO ")))
+            Assert.Equal("%", t.Last())
+        Next
+        Assert.Contains("(TOOL 8.00 PAI  D1)", r) : Assert.Contains("S1000", r) : Assert.Contains("F200", r)
+        Assert.Contains("(TOOL 8.00 PAI  D2)", fi) : Assert.Contains("S1200", fi) : Assert.Contains("F150", fi)
+        Assert.Contains("(TOOL 8.00 PAI  D1)", c) : Assert.Contains("S1000", c)
+        ' Roughing feeds to Z, then steps down by the pitch to E below it: 2, 4, 5 and, from Z-2, 4, 5.
+        Assert.Equal({"0.000", "-2.000", "-4.000", "-5.000", "-2.000", "-4.000", "-5.000"},
+                     r.Where(Function(l) l.StartsWith("G01Z")).Select(Function(l) l.Substring(4)).ToArray())
+        ' Finishing ends at F below Z; the check pass stays on top.
+        Assert.Contains("G01G41X12.828Y33.828Z-6.000D2", fi)
+        Assert.Contains("G01G41X-68.828Y2.828Z-6.000D2", fi)
+        Assert.Contains("G01G41X12.828Y33.828D1", c)
+        For Each name In {"R.nc", "F.nc", "C.nc"}
+            Assert.Equal({-10.0, 30.0, 5.0, 35.0}, Extent(name, 1))
+            Assert.Equal({-70.0, -50.0, -20.0, 20.0}, Extent(name, 2))
+        Next
+    End Sub
+
+End Class
