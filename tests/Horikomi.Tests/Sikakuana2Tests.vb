@@ -31,9 +31,12 @@ Public Class Sikakuana2Tests
         Directory.Delete(Dir, True)
     End Sub
 
-    ' Opens the window and fills every entry: tool 8 (D1, pitch 2, F200, S1000), finishing D2,
+    ' Opens the window afresh (without ini files) and fills every entry: tool 8 (D1, pitch 2, F200, S1000), finishing D2,
     ' 1 lap, F150, S1200, rapid Z 50, R-r 1, feed height 2; files R.nc F.nc C.nc in Dir.
     Private Function Open(ByVal ParamArray rows As String()) As FormSikakuana2
+        For Each n As String In Inis
+            File.Delete(Path.Combine(Curdr, n))
+        Next
         Dim f As New FormSikakuana2
         Modal.Run(Sub() f.Show())
         f.txtDia.Text = "8" : f.txtD.Text = "1" : f.txtPitch.Text = "2" : f.txtFeed.Text = "200" : f.txtSpeed.Text = "1000"
@@ -145,6 +148,75 @@ Public Class Sikakuana2Tests
             Assert.Equal({-10.0, 30.0, 5.0, 35.0}, Extent(name, 1))
             Assert.Equal({-70.0, -50.0, -20.0, 20.0}, Extent(name, 2))
         Next
+    End Sub
+
+    ' W3: each wrong entry gets its own message, and nothing is written.
+    <Fact>
+    Public Sub StartChecksEachEntryAndWritesNothingOnAWrongOne()
+        Dim cases As New Dictionary(Of String, Action(Of FormSikakuana2)) From {
+            {"空白のデータがあります。水色以外の空白部分を入力してください。", Sub(f) f.txtDia.Text = ""},
+            {"直径が入っていないか、マイナス値が入っています。", Sub(f) f.txtDia.Text = "-8"},
+            {"切込ピッチが０かマイナスです。", Sub(f) f.txtPitch.Text = "0"},
+            {"オフセットＤ、送り速度　または　回転数が０か、マイナス値が入っています。", Sub(f) f.txtFeed.Text = "-200"},
+            {"切削回数が０かマイナスです。", Sub(f) f.txtKaisu.Text = "0"},
+            {"仕上げオフセットＤ、送り速度　または　回転数が０か、マイナス値が入っています。", Sub(f) f.txtSpeed2.Text = "-1"},
+            {"早送り高さに、マイナス値が入っています。", Sub(f) f.txtZrapid.Text = "-1"},
+            {"切削送り高さに、マイナス値が入っています。", Sub(f) f.txtZFchange.Text = "-1"},
+            {"コーナーＲ（縦幅／２）とアプローチ円の半径の差に、マイナス値が入っています。", Sub(f) f.txtRr.Text = "-1"},
+            {"ディレクトリまたはファイル名がありません。", Sub(f) f.txtFile2.Text = ""},
+            {"横幅、縦幅、コーナーＲが０か、マイナス値が入っています。", Sub(f) f.DataGridView1(4, 1).Value = -40.0},
+            {"荒取り高さが０か、マイナス値が入っています。", Sub(f) f.DataGridView1(7, 1).Value = -3.0},
+            {"横幅の直線が０か、マイナス値になります。", Sub(f) f.DataGridView1(6, 0).Value = 20.0},
+            {"縦幅の直線が０か、マイナス値になります。", Sub(f) f.DataGridView1(6, 0).Value = 15.0},
+            {"工具径がアプローチ円弧より大きいです。 ", Sub(f) f.txtDia.Text = "10"},
+            {"切削データがありません。", Sub(f) f.DataGridView1.Rows.Clear()}}
+        For Each c In cases
+            Dim f = Open(Row1, Row2)
+            c.Value.Invoke(f)
+            Assert.Equal({c.Key}, Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)))
+            Close(f)
+        Next
+        ' Cancel in the island dialog stops the run.
+        Dim g = Open(Row1, Row2)
+        Dim seen = Modal.Run(Sub() g.btnExe.PerformClick(), Sub(d) CType(d, Dialog4kaku).Cancel_Button.PerformClick())
+        Assert.Equal({"ＮＣデータの作成を中止します。"}, Modal.Messages(seen))
+        Close(g)
+        Assert.Empty(Directory.GetFiles(Dir))
+    End Sub
+
+    ' W3 with "All" in the island dialog (a width outside its rule keeps it open with its
+    ' message), started at the left corner, helical: the pocket is cut in contours from the
+    ' island out, each from the left corner, the last one the full pocket.
+    <Fact>
+    Public Sub IslandAllCutsContoursFromTheIslandOut()
+        Dim f = Open(Row1)
+        f.rbnLeft.Checked = True : f.rbnHerical.Checked = True
+        Dim keptOpen As Boolean
+        Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(),
+                             Sub(d)
+                                 Dim dlg = CType(d, Dialog4kaku)
+                                 dlg.txt1stHaba.Text = "17"
+                                 dlg.OK_Button.PerformClick()
+                                 keptOpen = dlg.Visible
+                                 dlg.txt1stHaba.Text = "12"
+                                 dlg.OK_Button.PerformClick()
+                             End Sub)
+        Assert.True(keptOpen)
+        Assert.Equal({"掘り込み幅は、工具径以上で、工具径の２倍以下にして下さい。", "データは 1 行です。", "完了！"}, Modal.Messages(seen))
+        Close(f)
+        ' Island 12 wide, steps of (15 - 12 / 2) / 2 = 4.5 a side up to 40 x 30.
+        Dim contours = {"(WIDTH 22.000  LENGTH 12.000  CORNER 5.000 R)", "(WIDTH 31.000  LENGTH 21.000  CORNER 5.000 R)",
+                        "(WIDTH 40.000  LENGTH 30.000  CORNER 5.000 R)"}
+        For Each name In {"R.nc", "F.nc", "C.nc"}
+            Dim t = File.ReadAllLines(Path.Combine(Dir, name))
+            Assert.Equal(contours, t.Where(Function(l, i) l.StartsWith("(WIDTH") AndAlso t(i - 1).StartsWith("(-----")).ToArray())
+            Assert.Equal({-10.0, 30.0, 5.0, 35.0}, Extent(name, 1))
+        Next
+        Dim r = File.ReadAllLines(Path.Combine(Dir, "R.nc"))
+        Assert.Contains("(HERICAL CUT - START LEFT UP)", r)
+        Assert.Equal(9, r.Count(Function(l) l.StartsWith("(--- Z ")))
+        ' The full pocket is entered at its top left corner.
+        Assert.Contains("G01G41X-2.172Y33.828D1", r)
     End Sub
 
 End Class
