@@ -219,4 +219,91 @@ Public Class Sikakuana2Tests
         Assert.Contains("G01G41X-2.172Y33.828D1", r)
     End Sub
 
+    ' W6: "Others" reads plain numbers, "NC Data" the address words, scaling only numbers
+    ' without a decimal point; blank, comment and other lines are skipped.
+    <Fact>
+    Public Sub ReadFillsTheGridFromPlainNumbersOrNcWords()
+        Dim plain = Path.Combine(Dir, "plain.txt"), nc = Path.Combine(Dir, "nc.txt")
+        File.WriteAllLines(plain, {Row1, "", "(ROWS)", Row2, "1.5 2 3 0 40 30 5 5 6"})
+        File.WriteAllLines(nc, {"%", "(RECTANGLE2 X1)", "G00X12500Y-3000Z0A90.W40000H20.R5000E3000F4.5", "", "M02"})
+        Dim f = Open()
+        f.rbnNoNC.Checked = True : f.rbnUnit1.Checked = True
+        Dim seen = Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, plain))
+        Assert.Equal({"3 件読み込みました。"}, Modal.Messages(seen))
+        Assert.Equal({Row1, Row2, "1.5 2 3 0 40 30 5 5 6"}, Grid(f))
+        f.btnClear.PerformClick()
+        f.rbnNC.Checked = True : f.rbnUnit1000.Checked = True
+        Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, nc))
+        Assert.Equal({"12.5 -3 0 90 40 20 5 3 4.5"}, Grid(f))
+        Close(f)
+    End Sub
+
+    ' W7: the grid written to a file reads back the same.
+    <Fact>
+    Public Sub WriteGivesAFileThatReadsBackTheSame()
+        Dim data = Path.Combine(Dir, "data.txt")
+        Dim f = Open(Row1, "12.5 -3 0 90 40 20 5 3 4.5")
+        Modal.Run(Sub() f.btnWrite.PerformClick(), Modal.ChooseFile(f.SaveFileDialog1, data))
+        Assert.Equal({Row1, "12.5 -3 0 90 40 20 5 3 4.5"}, File.ReadAllLines(data))
+        f.btnClear.PerformClick()
+        f.rbnNoNC.Checked = True : f.rbnUnit1.Checked = True
+        Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, data))
+        Assert.Equal({Row1, "12.5 -3 0 90 40 20 5 3 4.5"}, Grid(f))
+        Close(f)
+    End Sub
+
+    ' W8: the entered Z and A go into every row; with every box empty there is no value.
+    <Fact>
+    Public Sub InputPutsZAndAIntoEveryRow()
+        Dim f = Open(Row1, Row2)
+        Assert.Equal({"入力する値がありません。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
+        f.TextZ.Text = "-3" : f.TextA.Text = "45"
+        Assert.Equal({"データは 2 行です。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
+        Assert.Equal({"10 20 -3 45 40 30 5 5 6", "-60 0 -3 45 40 20 5 3 4"}, Grid(f))
+        Close(f)
+    End Sub
+
+    ' W9: Insert puts a row above the current one; Clear empties the grid.
+    <Fact>
+    Public Sub InsertAddsARowAboveAndClearEmpties()
+        Dim f = Open(Row1, Row2)
+        f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
+        f.btnInsert.PerformClick()
+        Assert.Equal({Row1, "0        ", Row2}, Grid(f))
+        f.btnClear.PerformClick()
+        Assert.Empty(Grid(f))
+        Close(f)
+    End Sub
+
+    ' W10: each Edit button starts the editor set in Parameter with its file's path.
+    <Fact>
+    Public Sub EditButtonsStartTheEditorWithTheFile()
+        Dim script = Path.Combine(Dir, "editor.sh"), args = Path.Combine(Dir, "args.txt")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & args & "'" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & script).WaitForExit()
+        Dim editor = UseEditor
+        UseEditor = script
+        Try
+            Dim f = Open()
+            f.btnEditR.PerformClick() : f.btnEditF.PerformClick() : f.btnEditC.PerformClick()
+            Close(f)
+            Dim wait = Diagnostics.Stopwatch.StartNew()
+            Do Until File.Exists(args) AndAlso File.ReadAllLines(args).Length = 3 Or wait.ElapsedMilliseconds > 5000
+                Threading.Thread.Sleep(50)
+            Loop
+            Assert.Equal({Dir & "\C.nc", Dir & "\F.nc", Dir & "\R.nc"}, File.ReadAllLines(args).OrderBy(Function(l) l).ToArray())
+        Finally
+            UseEditor = editor
+        End Try
+    End Sub
+
+    ' W11: Cancel closes the window (saving its entries).
+    <Fact>
+    Public Sub CancelClosesTheWindow()
+        Dim f = Open(Row1)
+        Modal.Run(Sub() f.btnCancel.PerformClick())
+        Assert.True(f.IsDisposed)
+        Assert.Equal({Row1}, File.ReadAllLines(Path.Combine(Curdr, "ShikakuData2.ini")))
+    End Sub
+
 End Class
