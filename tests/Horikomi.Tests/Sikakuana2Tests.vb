@@ -125,9 +125,17 @@ Public Class Sikakuana2Tests
         Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
         Assert.IsType(Of Dialog4kaku)(seen(0).Window)
         Assert.Equal({"データは 2 行です。", "完了！"}, Modal.Messages(seen))
+        ' Started again, the files exist: Cancel at the prompt keeps them.
+        Dim r = File.ReadAllLines(Path.Combine(Dir, "R.nc"))
+        File.WriteAllText(Path.Combine(Dir, "F.nc"), "kept")
+        Modal.MessageAnswer = DialogResult.Cancel
+        seen = Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
+        Assert.Equal({"データは 2 行です。", "ファイル名が既に存在します。上書きしますか？"}, Modal.Messages(seen))
+        Assert.Equal("kept", File.ReadAllText(Path.Combine(Dir, "F.nc")))
+        Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
         Close(f)
 
-        Dim r = File.ReadAllLines(Path.Combine(Dir, "R.nc"))
+        Assert.Equal(r, File.ReadAllLines(Path.Combine(Dir, "R.nc")))
         Dim fi = File.ReadAllLines(Path.Combine(Dir, "F.nc"))
         Dim c = File.ReadAllLines(Path.Combine(Dir, "C.nc"))
         For Each t In {r, fi, c}
