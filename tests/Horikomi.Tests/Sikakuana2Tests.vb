@@ -1,7 +1,7 @@
 Imports System.Globalization
 Imports System.Text.RegularExpressions
 
-''' <summary>The RECTANGLE2 window (FormSikakuana2): jobs W1 to W3 and W6 to W11.</summary>
+''' <summary>The RECTANGLE2 window (FormSikakuana2): jobs W1 to W11 (W12 is in DeepCutTests).</summary>
 Public Class Sikakuana2Tests
     Implements IDisposable
 
@@ -312,6 +312,35 @@ Public Class Sikakuana2Tests
         Modal.Run(Sub() f.btnCancel.PerformClick())
         Assert.True(f.IsDisposed)
         Assert.Equal({Row1}, File.ReadAllLines(Path.Combine(Curdr, "ShikakuData2.ini")))
+    End Sub
+
+    ' W4: after Start, each draw button shows its file in the graph window; a missing file and
+    ' one that can't be drawn give their messages.
+    <Fact>
+    Public Sub DrawButtonsShowTheFilesInTheGraphWindow()
+        Dim f = Open(Row1, Row2)
+        Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
+        For Each b In {f.BtnDisp, f.BtnDisp2, f.btnKakunin}
+            Dim seen = Modal.Run(Sub() b.PerformClick())
+            Assert.IsType(Of FormGraphCircle)(Assert.Single(seen).Window)
+        Next
+        File.Delete(Path.Combine(Dir, "F.nc"))
+        Assert.Equal({"仕上げファイル名が存在しません。"}, Modal.Messages(Modal.Run(Sub() f.BtnDisp2.PerformClick())))
+        File.WriteAllText(Path.Combine(Dir, "C.nc"), "%" & vbLf & "G01X1Y2Q&" & vbLf)
+        Assert.Equal({"エラーがあるので描画できません。"}, Modal.Messages(Modal.Run(Sub() f.btnKakunin.PerformClick())))
+        Close(f)
+    End Sub
+
+    ' W5: the two time buttons show the time window for their files.
+    <Fact>
+    Public Sub TimeButtonsShowTheTimeWindow()
+        Dim f = Open(Row1, Row2)
+        Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
+        For Each b In {f.BtnTimeA, f.BtnTimeS}
+            Dim seen = Modal.Run(Sub() b.PerformClick())
+            Assert.IsType(Of FormNcTime)(Assert.Single(seen).Window)
+        Next
+        Close(f)
     End Sub
 
 End Class
