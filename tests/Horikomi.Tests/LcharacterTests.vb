@@ -1,4 +1,4 @@
-''' <summary>The L SLOT window's jobs (W1 to W3, W6 to W11).</summary>
+''' <summary>The L SLOT window's jobs (W1 to W11).</summary>
 Public Class LcharacterTests
     Implements IDisposable
 
@@ -11,7 +11,7 @@ Public Class LcharacterTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As String In {"Lslot.ini", "LslotData.ini"}
+        For Each f As String In {"Lslot.ini", "LslotData.ini", "File9"}
             File.Delete(Path.Combine(Curdr, f))
         Next
         English = False
@@ -247,6 +247,43 @@ Public Class LcharacterTests
         Dim f = Open()
         Modal.Run(Sub() f.btnCancel.PerformClick())
         Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub DrawButtonsShowThePathsAfterStart()
+        Using f = Open()
+            Fill(f)
+            Modal.Run(Sub() f.btnExe.PerformClick(), Outside)
+            For Each b In {f.BtnDisp, f.BtnDisp2, f.btnKakunin}
+                Assert.IsType(Of FormGraphCircle)(Assert.Single(Modal.Run(Sub() b.PerformClick())).Window)
+            Next
+            ' The check path turns about each row's corner centre; File9 holds each row's corner at Z and at depth.
+            Dim centres = NcMoves.Where(Function(m) m.Kind = 3).Select(Function(m) (Math.Round(m.Cx, 3), Math.Round(m.Cy, 3)))
+            Assert.Equal({(16.0, 26.0), (44.0, -24.0)}, centres)
+            Assert.Equal(4, File.ReadAllLines(Path.Combine(Curdr, "File9")).Count(Function(l) l = "-9988"))
+            File.AppendAllText(Dir & "\c.nc", "G91X1." & vbCrLf)
+            Assert.Equal({"エラーがあるので描画できません。"}, Modal.Messages(Modal.Run(Sub() f.btnKakunin.PerformClick())))
+            f.txtFile.Text = "none.nc"
+            Assert.Equal({"荒取りファイル名が存在しません。"}, Modal.Messages(Modal.Run(Sub() f.BtnDisp.PerformClick())))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TimeButtonsShowTheTimeOfTheirFile()
+        Dim shown As New List(Of String)
+        Using f = Open()
+            Fill(f)
+            Modal.Run(Sub() f.btnExe.PerformClick(), Outside)
+            File.WriteAllLines(Dir & "\f.nc", {"G01X100.F100"})
+            For Each b In {f.BtnTimeA, f.BtnTimeS}
+                Modal.Run(Sub() b.PerformClick(), Sub(w)
+                                                      shown.AddRange({CType(w, FormNcTime).LblFile.Text, CType(w, FormNcTime).LblCut.Text})
+                                                      w.Close()
+                                                  End Sub)
+            Next
+        End Using
+        Assert.Equal({"r.nc", "f.nc", "0:01:00"}, {shown(0), shown(2), shown(3)})
+        Assert.NotEqual("0:00:00", shown(1))
     End Sub
 
 End Class
