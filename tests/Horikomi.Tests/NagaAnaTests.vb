@@ -142,6 +142,28 @@ Public Class NagaAnaTests
     End Sub
 
     <Fact>
+    Public Sub HelicalCutFromTheCentreOrTheLeftEndStaysInTheHoleAndOverwriteAsksFirst()
+        Dim f = Open({10, 20, 0, 0}, {50, -10, -2, 90})
+        f.rbnHerical.Checked = True
+        For Each start As RadioButton In {f.rbnCnt, f.rbnLeft}
+            start.Checked = True
+            Modal.Run(Sub() f.btnExe.PerformClick())
+            For Each c In {({"R.nc", "-4.8"}), ({"F.nc", "-5"}), ({"C.nc", "0"})}
+                Dim b = Blocks(c(0))
+                AssertBlock({-10, 30, 15, 25, CDbl(c(1))}, b(0))
+                AssertBlock({45, 55, -30, 10, CDbl(c(1)) - 2}, b(1))
+            Next
+            Assert.Contains(If(start Is f.rbnLeft, "(HERICAL CUT - START LEFT EDGE)|", "(HERICAL CUT - START CENTER)|"), Text("R.nc"))
+        Next
+        File.WriteAllText(Path.Combine(Dir, "R.nc"), "kept")
+        Modal.MessageAnswer = DialogResult.Cancel
+        Dim seen = Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick()))
+        Assert.Equal({"データは 2 行です。", "ファイル名が既に存在します。上書きしますか？"}, seen)
+        Assert.Equal("kept", Text("R.nc"))
+        Close(f)
+    End Sub
+
+    <Fact>
     Public Sub StartWithAWrongEntrySaysWhichAndWritesNothing()
         Dim f = Open({10, 20, 0, 0})
         f.rbnG01.Checked = True
@@ -175,6 +197,7 @@ Public Class NagaAnaTests
     Public Sub AWideHoleAsksTheIslandDialogWhichKeepsAWrongWidthAndCancelStops()
         Dim f = Open({10, 20, 0, 0})
         f.txtTate.Text = "20"
+        f.rbnLeft.Checked = True
         Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), Sub(d) CType(d, Dialog4kaku).Cancel_Button.PerformClick())
         Assert.Equal({"加工方法の選択", "ＮＣデータの作成を中止します。"}, seen.Select(Function(s) s.Text))
         Assert.Empty(Directory.GetFiles(Dir))
