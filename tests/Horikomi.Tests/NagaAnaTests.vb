@@ -225,6 +225,43 @@ Public Class NagaAnaTests
     End Sub
 
     <Fact>
+    Public Sub DrawButtonsShowTheGraphAfterStartAndNameAMissingOrBadFile()
+        Dim f = Open({10, 20, 0, 0}, {50, -10, -2, 90})
+        Dim seen As New List(Of String)
+        For Each b As Button In {f.BtnDisp, f.BtnDisp2, f.btnKakunin}
+            seen.AddRange(Modal.Messages(Modal.Run(Sub() b.PerformClick())))
+        Next
+        Assert.Equal({"荒取りファイル名が存在しません。", "仕上げファイル名が存在しません。", "確認ファイル名が存在しません。"}, seen)
+        Modal.Run(Sub() f.btnExe.PerformClick())
+        For Each b As Button In {f.BtnDisp, f.BtnDisp2, f.btnKakunin}
+            Assert.IsType(Of FormGraphCircle)(Assert.Single(Modal.Run(Sub() b.PerformClick())).Window)
+        Next
+        ' The outline of both holes: a start circle and the outline at Z and at the depth each.
+        Dim outline = File.ReadAllLines(Path.Combine(Curdr, "File9"))
+        Assert.Equal({2, 8, 8}, {"1014", "1011", "-9988"}.Select(Function(c) outline.Count(Function(l) l = c)))
+        File.AppendAllText(Path.Combine(Dir, "F.nc"), "G91X1." & vbLf)
+        Assert.Equal({"エラーがあるので描画できません。"}, Modal.Messages(Modal.Run(Sub() f.BtnDisp2.PerformClick())))
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub TimeButtonsShowTheTimeOfTheRoughingAndFinishingFiles()
+        Dim f = Open({10, 20, 0, 0})
+        Dim seen As New List(Of String)
+        For Each b As Button In {f.BtnTimeA, f.BtnTimeS}
+            seen.AddRange(Modal.Messages(Modal.Run(Sub() b.PerformClick())))
+        Next
+        Assert.Equal({"荒取りＮＣファイル名が存在しません。", "仕上ＮＣファイル名が存在しません。"}, seen)
+        Modal.Run(Sub() f.btnExe.PerformClick())
+        For Each c In {({f.BtnTimeA, "R.nc"}), ({f.BtnTimeS, "F.nc"})}
+            Dim t = DirectCast(Assert.Single(Modal.Run(Sub() CType(c(0), Button).PerformClick())).Window, FormNcTime)
+            Assert.Equal(c(1), t.LblFile.Text)
+            Assert.NotEqual("0:00:00", t.LblCut.Text)
+        Next
+        Close(f)
+    End Sub
+
+    <Fact>
     Public Sub ReadTakesPlainNumbersAndNcWordsWithTheUnitAndSkipsEmptyLines()
         Dim f = Open()
         Dim plain = Path.Combine(Dir, "plain.txt"), nc = Path.Combine(Dir, "nc.txt")
