@@ -48,15 +48,6 @@ Public Class KeyTests
         f.DataGridView1.Rows.Add(50.0, 60.0, -2.0, 90.0)
     End Sub
 
-    Private Function Grid(ByVal f As FormKey) As List(Of String)
-        Dim rows As New List(Of String)
-        For i As Integer = 0 To f.DataGridView1.RowCount - 1
-            If f.DataGridView1.Rows(i).IsNewRow Then Continue For
-            rows.Add(String.Join(" ", Enumerable.Range(0, 4).Select(Function(c) CStr(f.DataGridView1(c, i).Value))))
-        Next
-        Return rows
-    End Function
-
     <Fact>
     Public Sub W1_ClosingSavesAndOpeningRestoresWithEnglishCaptions()
         Dim f = Open()
@@ -76,7 +67,7 @@ Public Class KeyTests
         Assert.Equal("c.nc", g.txtFile3.Text)
         Assert.Equal(Dir, g.txtDir.Text)
         Assert.True(g.rbnLeft.Checked And g.rbnG01.Checked And g.rbnUnit1000.Checked And g.rbnNC.Checked And g.RdoBtnYes.Checked)
-        Assert.Equal({"10 20 -1 0", "50 60 -2 90"}, Grid(g))
+        Assert.Equal({"10 20 -1 0", "50 60 -2 90"}, GridRows(g.DataGridView1))
         Assert.Equal("KEYWAY (OFFSET G41)", g.Text)
         Assert.Equal("START", g.btnExe.Text)
         Assert.Equal("Angle", g.DataGridView1.Columns(3).HeaderText)
@@ -197,12 +188,12 @@ Public Class KeyTests
         File.WriteAllLines(data, {"1000 2000 -100 0", "", "(COMMENT)", "1.5 2.5 -2. 90."})
         f.rbnNoNC.Checked = True : f.rbnUnit100.Checked = True
         Assert.Equal({"2 件読み込みました。"}, Modal.Messages(Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, data))))
-        Assert.Equal({"10 20 -1 0", "1.5 2.5 -2 90"}, Grid(f))
+        Assert.Equal({"10 20 -1 0", "1.5 2.5 -2 90"}, GridRows(f.DataGridView1))
         f.btnClear.PerformClick()
         File.WriteAllLines(data, {"%", "(KEY DATA)", "G00X12500Y-3000Z0", "", "G01X1.5Y2000Z-1.A90000F300"})
         f.rbnNC.Checked = True : f.rbnUnit1000.Checked = True
         Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, data))
-        Assert.Equal({"12.5 -3 0 0", "1.5 2 -1 90"}, Grid(f))
+        Assert.Equal({"12.5 -3 0 0", "1.5 2 -1 90"}, GridRows(f.DataGridView1))
         Modal.Run(Sub() f.Close())
     End Sub
 
@@ -211,13 +202,13 @@ Public Class KeyTests
         Dim f = Open()
         Fill(f)
         f.DataGridView1(0, 0).Value = 12.5
-        Dim rows = Grid(f)
+        Dim rows = GridRows(f.DataGridView1)
         Dim data = Path.Combine(Dir, "w.txt")
         Modal.Run(Sub() f.btnWrite.PerformClick(), Modal.ChooseFile(f.SaveFileDialog1, data))
         f.btnClear.PerformClick()
         f.rbnNoNC.Checked = True : f.rbnUnit1.Checked = True
         Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, data))
-        Assert.Equal(rows, Grid(f))
+        Assert.Equal(rows, GridRows(f.DataGridView1))
         Modal.Run(Sub() f.Close())
     End Sub
 
@@ -228,10 +219,10 @@ Public Class KeyTests
         Assert.Equal({"入力する値がありません。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
         f.TextZ.Text = "-3" : f.TextA.Text = "45"
         Assert.Equal({"データは 2 行です。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
-        Assert.Equal({"10 20 -3 45", "50 60 -3 45"}, Grid(f))
+        Assert.Equal({"10 20 -3 45", "50 60 -3 45"}, GridRows(f.DataGridView1))
         f.TextZ.Text = "-4" : f.TextA.Text = ""
         Modal.Run(Sub() f.btnInputZ.PerformClick())
-        Assert.Equal({"10 20 -4 45", "50 60 -4 45"}, Grid(f))
+        Assert.Equal({"10 20 -4 45", "50 60 -4 45"}, GridRows(f.DataGridView1))
         Modal.Run(Sub() f.Close())
     End Sub
 
@@ -241,9 +232,9 @@ Public Class KeyTests
         Fill(f)
         f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
         f.btnInsert.PerformClick()
-        Assert.Equal({"10 20 -1 0", "0   ", "50 60 -2 90"}, Grid(f))
+        Assert.Equal({"10 20 -1 0", "0   ", "50 60 -2 90"}, GridRows(f.DataGridView1))
         f.btnClear.PerformClick()
-        Assert.Empty(Grid(f))
+        Assert.Empty(GridRows(f.DataGridView1))
         Modal.Run(Sub() f.Close())
     End Sub
 

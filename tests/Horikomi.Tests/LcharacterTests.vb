@@ -51,13 +51,6 @@ Public Class LcharacterTests
         Return File.ReadAllLines(Dir & "\" & name)
     End Function
 
-    ' Answers the island dialog with Outside only.
-    Private ReadOnly Outside As Action(Of Form) =
-        Sub(d)
-            CType(d, Dialog4kaku).RbtnSoto.Checked = True
-            CType(d, Dialog4kaku).OK_Button.PerformClick()
-        End Sub
-
     <Fact>
     Public Sub ClosingSavesAndOpeningRestoresInEnglish()
         Using f = Open()
@@ -87,7 +80,7 @@ Public Class LcharacterTests
     Public Sub StartWritesTheThreeFilesForEveryRow()
         Using f = Open()
             Fill(f)
-            Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), Outside)
+            Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
             Assert.IsType(Of Dialog4kaku)(seen(0).Window)
             Assert.Equal({"データは 2 行です。", "完了！"}, Modal.Messages(seen))
             Dim r = NcFile("r.nc"), fi = NcFile("f.nc"), c = NcFile("c.nc")
@@ -253,7 +246,7 @@ Public Class LcharacterTests
     Public Sub DrawButtonsShowThePathsAfterStart()
         Using f = Open()
             Fill(f)
-            Modal.Run(Sub() f.btnExe.PerformClick(), Outside)
+            Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
             For Each b In {f.BtnDisp, f.BtnDisp2, f.btnKakunin}
                 Assert.IsType(Of FormGraphCircle)(Assert.Single(Modal.Run(Sub() b.PerformClick())).Window)
             Next
@@ -273,7 +266,7 @@ Public Class LcharacterTests
         Dim shown As New List(Of String)
         Using f = Open()
             Fill(f)
-            Modal.Run(Sub() f.btnExe.PerformClick(), Outside)
+            Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
             File.WriteAllLines(Dir & "\f.nc", {"G01X100.F100"})
             For Each b In {f.BtnTimeA, f.BtnTimeS}
                 Modal.Run(Sub() b.PerformClick(), Sub(w)

@@ -47,14 +47,6 @@ Public Class NagaAnaTests
         f.Dispose()
     End Sub
 
-    Private Function Grid(ByVal f As FormNagaAna) As String
-        Dim s As New List(Of String)
-        For Each r As DataGridViewRow In f.DataGridView1.Rows
-            If Not r.IsNewRow Then s.Add(String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
-        Next
-        Return String.Join("|", s)
-    End Function
-
     ' For each "(----  NO n" block of an NC file: the extent of its cutting moves (G01, G03 along
     ' the arc) as min X, max X, min Y, max Y, and the lowest Z.
     Private Function Blocks(ByVal name As String) As List(Of Double())
@@ -108,7 +100,7 @@ Public Class NagaAnaTests
         Assert.Empty(Modal.Run(Sub() g.Show()))
         Assert.Equal({"8", "40", "10", "4.8", Dir, "C.nc"}, {g.txtDia.Text, g.txtYoko.Text, g.txtTate.Text, g.txtRH.Text, g.txtDir.Text, g.txtFile3.Text})
         Assert.True(g.RdoBtnYes.Checked And g.rbnUnit1000.Checked And g.rbnG01.Checked And g.rbnNC.Checked And g.rbnHerical.Checked And g.rbnLeft.Checked)
-        Assert.Equal("10 20 0 0|1.5 -3 -2 90", Grid(g))
+        Assert.Equal({"10 20 0 0", "1.5 -3 -2 90"}, GridRows(g.DataGridView1))
         Assert.Equal({"LONG HOLE (OFFSET G41)", "START", "Angle"}, {g.Text, g.btnExe.Text, g.DataGridView1.Columns(3).HeaderText})
         Close(g)
     End Sub
@@ -271,7 +263,7 @@ Public Class NagaAnaTests
         Assert.Equal({"2 件読み込みました。"}, Modal.Messages(Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, plain))))
         f.rbnNC.Checked = True : f.rbnUnit1000.Checked = True
         Assert.Equal({"4 件読み込みました。"}, Modal.Messages(Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, nc))))
-        Assert.Equal("12.5 2.5 -3 45|10 20 0 0|12.5 -3 0 0|1.5 2 -1 90", Grid(f))
+        Assert.Equal({"12.5 2.5 -3 45", "10 20 0 0", "12.5 -3 0 0", "1.5 2 -1 90"}, GridRows(f.DataGridView1))
         Close(f)
     End Sub
 
@@ -283,7 +275,7 @@ Public Class NagaAnaTests
         f.btnClear.PerformClick()
         f.rbnNoNC.Checked = True : f.rbnUnit1.Checked = True
         Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, data))
-        Assert.Equal("10 20 -2 0|1.5 -3.25 0 90", Grid(f))
+        Assert.Equal({"10 20 -2 0", "1.5 -3.25 0 90"}, GridRows(f.DataGridView1))
         Close(f)
     End Sub
 
@@ -294,7 +286,7 @@ Public Class NagaAnaTests
         Assert.Equal({"データは 2 行です。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
         f.TextZ.Text = "" : f.TextA.Text = "45"
         Modal.Run(Sub() f.btnInputZ.PerformClick())
-        Assert.Equal("10 20 -3 45|50 -10 -3 45", Grid(f))
+        Assert.Equal({"10 20 -3 45", "50 -10 -3 45"}, GridRows(f.DataGridView1))
         f.TextA.Text = ""
         Assert.Equal({"入力する値がありません。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
         Close(f)
@@ -305,9 +297,9 @@ Public Class NagaAnaTests
         Dim f = Open({10, 20, 0, 0}, {50, -10, -2, 90})
         f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
         f.btnInsert.PerformClick()
-        Assert.Equal("10 20 0 0|0   |50 -10 -2 90", Grid(f))
+        Assert.Equal({"10 20 0 0", "0   ", "50 -10 -2 90"}, GridRows(f.DataGridView1))
         f.btnClear.PerformClick()
-        Assert.Equal("", Grid(f))
+        Assert.Empty(GridRows(f.DataGridView1))
         Close(f)
     End Sub
 

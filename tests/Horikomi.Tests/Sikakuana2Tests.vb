@@ -54,18 +54,6 @@ Public Class Sikakuana2Tests
         f.Dispose()
     End Sub
 
-    ' The grid's rows (not the new row) as text, values separated by spaces.
-    Private Shared Function Grid(ByVal f As FormSikakuana2) As String()
-        Return f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
-            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))).ToArray()
-    End Function
-
-    ' Answers the island dialog with "Outside only".
-    Private Shared Sub OutsideOnly(ByVal d As Form)
-        CType(d, Dialog4kaku).RbtnSoto.Checked = True
-        CType(d, Dialog4kaku).OK_Button.PerformClick()
-    End Sub
-
     ' X min, X max, Y min, Y max of the moves in block n ("(----  NO n  ----)") of an NC file,
     ' without the closing return to X0 Y0.
     Private Function Extent(ByVal name As String, ByVal n As Integer) As Double()
@@ -100,7 +88,7 @@ Public Class Sikakuana2Tests
                       g.txtFeed2.Text, g.txtSpeed2.Text, g.txtZrapid.Text, g.txtRr.Text, g.txtZFchange.Text,
                       g.txtDir.Text, g.txtFile.Text, g.txtFile2.Text, g.txtFile3.Text})
         Assert.True(g.RdoBtnYes.Checked And g.rbnUnit1000.Checked And g.rbnNC.Checked And g.rbnHerical.Checked And g.rbnLeft.Checked)
-        Assert.Equal({Row1, Row2}, Grid(g))
+        Assert.Equal({Row1, Row2}, GridRows(g.DataGridView1))
         Assert.Equal("RECTANGLE2 (OFFSET G41)", g.Text)
         Assert.Equal("START", g.btnExe.Text)
         Assert.Equal("Width W", g.DataGridView1.Columns(4).HeaderText)
@@ -238,11 +226,11 @@ Public Class Sikakuana2Tests
         f.rbnNoNC.Checked = True : f.rbnUnit1.Checked = True
         Dim seen = Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, plain))
         Assert.Equal({"3 件読み込みました。"}, Modal.Messages(seen))
-        Assert.Equal({Row1, Row2, "1.5 2 3 0 40 30 5 5 6"}, Grid(f))
+        Assert.Equal({Row1, Row2, "1.5 2 3 0 40 30 5 5 6"}, GridRows(f.DataGridView1))
         f.btnClear.PerformClick()
         f.rbnNC.Checked = True : f.rbnUnit1000.Checked = True
         Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, nc))
-        Assert.Equal({"12.5 -3 0 90 40 20 5 3 4.5"}, Grid(f))
+        Assert.Equal({"12.5 -3 0 90 40 20 5 3 4.5"}, GridRows(f.DataGridView1))
         Close(f)
     End Sub
 
@@ -256,7 +244,7 @@ Public Class Sikakuana2Tests
         f.btnClear.PerformClick()
         f.rbnNoNC.Checked = True : f.rbnUnit1.Checked = True
         Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, data))
-        Assert.Equal({Row1, "12.5 -3 0 90 40 20 5 3 4.5"}, Grid(f))
+        Assert.Equal({Row1, "12.5 -3 0 90 40 20 5 3 4.5"}, GridRows(f.DataGridView1))
         Close(f)
     End Sub
 
@@ -267,7 +255,7 @@ Public Class Sikakuana2Tests
         Assert.Equal({"入力する値がありません。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
         f.TextZ.Text = "-3" : f.TextA.Text = "45"
         Assert.Equal({"データは 2 行です。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
-        Assert.Equal({"10 20 -3 45 40 30 5 5 6", "-60 0 -3 45 40 20 5 3 4"}, Grid(f))
+        Assert.Equal({"10 20 -3 45 40 30 5 5 6", "-60 0 -3 45 40 20 5 3 4"}, GridRows(f.DataGridView1))
         Close(f)
     End Sub
 
@@ -277,9 +265,9 @@ Public Class Sikakuana2Tests
         Dim f = Open(Row1, Row2)
         f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
         f.btnInsert.PerformClick()
-        Assert.Equal({Row1, "0        ", Row2}, Grid(f))
+        Assert.Equal({Row1, "0        ", Row2}, GridRows(f.DataGridView1))
         f.btnClear.PerformClick()
-        Assert.Empty(Grid(f))
+        Assert.Empty(GridRows(f.DataGridView1))
         Close(f)
     End Sub
 

@@ -44,12 +44,6 @@ Public Class SikakuanaTests
         f.DataGridView1.Rows.Add(100, 50, -1, 90)
     End Sub
 
-    ' Answers the island dialog with "Outside only".
-    Private Shared Sub OutsideOnly(ByVal d As Form)
-        CType(d, Dialog4kaku).RbtnSoto.Checked = True
-        CType(d, Dialog4kaku).OK_Button.PerformClick()
-    End Sub
-
     Private Function Nc(ByVal name As String) As String
         Return Path.Combine(Dir, name)
     End Function
@@ -73,11 +67,6 @@ Public Class SikakuanaTests
         Return result
     End Function
 
-    Private Function Rows(ByVal f As FormSikakuana) As List(Of String)
-        Return f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
-            Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToList()
-    End Function
-
     <Fact>
     Public Sub W1_ClosingSavesAndOpeningRestoresInEnglish()
         Dim f = Open()
@@ -90,7 +79,7 @@ Public Class SikakuanaTests
             Assert.Equal("30", g.txtTate.Text)
             Assert.Equal(Dir, g.txtDir.Text)
             Assert.True(g.rbnG00.Checked)
-            Assert.Equal({"10 20 0 0", "100 50 -1 90"}, Rows(g))
+            Assert.Equal({"10 20 0 0", "100 50 -1 90"}, GridRows(g.DataGridView1))
             Assert.Equal("RECTANGLE (OFFSET G41)", g.Text)
             Assert.Equal("START", g.btnExe.Text)
             Assert.Equal("Width", g.Label33.Text)
@@ -227,7 +216,7 @@ Public Class SikakuanaTests
             f.rbnNC.Checked = True
             f.rbnUnit1000.Checked = True
             Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, words))
-            Assert.Equal({"1 2 3 4", "5 6.5 -7 0", "8 9 10 45", "12.5 -3 0 0", "1.5 2 -1 0"}, Rows(f))
+            Assert.Equal({"1 2 3 4", "5 6.5 -7 0", "8 9 10 45", "12.5 -3 0 0", "1.5 2 -1 0"}, GridRows(f.DataGridView1))
             Modal.Run(Sub() f.Close())
         End Using
     End Sub
@@ -243,7 +232,7 @@ Public Class SikakuanaTests
             f.rbnNoNC.Checked = True
             f.rbnUnit1.Checked = True
             Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, file))
-            Assert.Equal({"10 20 0 0", "100 50 -1 90", "-2.5 0.25 3 0"}, Rows(f))
+            Assert.Equal({"10 20 0 0", "100 50 -1 90", "-2.5 0.25 3 0"}, GridRows(f.DataGridView1))
             Modal.Run(Sub() f.Close())
         End Using
     End Sub
@@ -254,11 +243,11 @@ Public Class SikakuanaTests
             Fill(f)
             f.TextZ.Text = "-2.5"
             Assert.Equal({"データは 2 行です。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
-            Assert.Equal({"10 20 -2.5 0", "100 50 -2.5 90"}, Rows(f))
+            Assert.Equal({"10 20 -2.5 0", "100 50 -2.5 90"}, GridRows(f.DataGridView1))
             f.TextZ.Text = ""
             f.TextA.Text = "30"
             Modal.Run(Sub() f.btnInputZ.PerformClick())
-            Assert.Equal({"10 20 -2.5 30", "100 50 -2.5 30"}, Rows(f))
+            Assert.Equal({"10 20 -2.5 30", "100 50 -2.5 30"}, GridRows(f.DataGridView1))
             f.TextA.Text = ""
             Assert.Equal({"入力する値がありません。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
             Modal.Run(Sub() f.Close())
@@ -271,9 +260,9 @@ Public Class SikakuanaTests
             Fill(f)
             f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
             f.btnInsert.PerformClick()
-            Assert.Equal({"10 20 0 0", "0   ", "100 50 -1 90"}, Rows(f))
+            Assert.Equal({"10 20 0 0", "0   ", "100 50 -1 90"}, GridRows(f.DataGridView1))
             f.btnClear.PerformClick()
-            Assert.Empty(Rows(f))
+            Assert.Empty(GridRows(f.DataGridView1))
             Modal.Run(Sub() f.Close())
         End Using
     End Sub
