@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 ''' <summary>The KEYWAY window's jobs (FormKey, W1 to W11).</summary>
 Public Class KeyTests
     Implements IDisposable
@@ -74,43 +72,13 @@ Public Class KeyTests
         Modal.Run(Sub() g.Close())
     End Sub
 
-    ' Per block of moves ("(----  NO n  ----)"): the extent of the compensated contour (end points
-    ' and the full circles of its arcs) and the lowest Z, as {minX, maxX, minY, maxY, minZ}.
-    Private Function Blocks(ByVal name As String) As List(Of Double())
-        Dim list As New List(Of Double())
-        Dim b() As Double = Nothing
-        Dim x, y As Double, comp As Boolean
-        For Each l In File.ReadAllLines(Path.Combine(Dir, name))
-            If l.StartsWith("(----  NO") Then b = {1000, -1000, 1000, -1000, 1000} : list.Add(b)
-            If b Is Nothing OrElse l.StartsWith("(") Then Continue For
-            Dim w As New Dictionary(Of String, Double)
-            For Each m As Match In Regex.Matches(l, "([XYZIJ])(-?[0-9.]+)")
-                w(m.Groups(1).Value) = CDbl(m.Groups(2).Value)
-            Next
-            Dim x0 = x, y0 = y
-            If w.ContainsKey("X") Then x = w("X")
-            If w.ContainsKey("Y") Then y = w("Y")
-            If w.ContainsKey("Z") Then b(4) = Math.Min(b(4), w("Z"))
-            If l.Contains("G41") Then comp = True
-            If l.Contains("G40") Then comp = False
-            If Not comp Then Continue For
-            Dim pts As New List(Of Double()) From {New Double() {x, y, 0}}
-            If l.StartsWith("G03") Then pts.Add({x0 + w("I"), y0 + w("J"), Math.Sqrt(w("I") ^ 2 + w("J") ^ 2)})
-            For Each p In pts
-                b(0) = Math.Min(b(0), Math.Round(p(0) - p(2), 2)) : b(1) = Math.Max(b(1), Math.Round(p(0) + p(2), 2))
-                b(2) = Math.Min(b(2), Math.Round(p(1) - p(2), 2)) : b(3) = Math.Max(b(3), Math.Round(p(1) + p(2), 2))
-            Next
-        Next
-        Return list
-    End Function
-
     ' Width 40 and length 10 at X10 Y20 reach X -10 to 30, Y 15 to 25; turned by 90 at X50 Y60,
     ' X 45 to 55, Y 40 to 80. Roughing goes RoughH 2 below Z, finishing FinishH 2.5, the check
     ' stays at Z.
     Private Sub CheckFiles()
-        Assert.Equal({New Double() {-10, 30, 15, 25, -3}, New Double() {45, 55, 40, 80, -4}}, Blocks("r.nc"))
-        Assert.Equal({New Double() {-10, 30, 15, 25, -3.5}, New Double() {45, 55, 40, 80, -4.5}}, Blocks("f.nc"))
-        Assert.Equal({New Double() {-10, 30, 15, 25, -1}, New Double() {45, 55, 40, 80, -2}}, Blocks("c.nc"))
+        Assert.Equal({New Double() {-10, 30, 15, 25, -3}, New Double() {45, 55, 40, 80, -4}}, Blocks(Path.Combine(Dir, "r.nc")))
+        Assert.Equal({New Double() {-10, 30, 15, 25, -3.5}, New Double() {45, 55, 40, 80, -4.5}}, Blocks(Path.Combine(Dir, "f.nc")))
+        Assert.Equal({New Double() {-10, 30, 15, 25, -1}, New Double() {45, 55, 40, 80, -2}}, Blocks(Path.Combine(Dir, "c.nc")))
         For Each t In {Tuple.Create("r.nc", "(TOOL 6.00 PAI  D11)", "S1200", "F300"),
                        Tuple.Create("f.nc", "(TOOL 8.00 PAI  D12)", "S1500", "F200"),
                        Tuple.Create("c.nc", "(TOOL 6.00 PAI  D11)", "S1200", "F300")}
@@ -146,7 +114,7 @@ Public Class KeyTests
         f.txtTate.Text = "14"
         Assert.Equal({"ヘリカル切削の場合、真中に島ができます。" & vbCrLf & "長穴で切削する事をお薦めします。", "データは 2 行です。", "完了！"},
                      Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick())))
-        Assert.Equal(New Double() {-10, 30, 13, 27, -3}, Blocks("r.nc")(0))
+        Assert.Equal(New Double() {-10, 30, 13, 27, -3}, Blocks(Path.Combine(Dir, "r.nc"))(0))
         Modal.Run(Sub() f.Close())
     End Sub
 

@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 ''' <summary>The LONG HOLE window's jobs (W1 to W3, W6 to W11), through the real FormNagaAna.</summary>
 Public Class NagaAnaTests
     Implements IDisposable
@@ -47,36 +45,6 @@ Public Class NagaAnaTests
         f.Dispose()
     End Sub
 
-    ' For each "(----  NO n" block of an NC file: the extent of its cutting moves (G01, G03 along
-    ' the arc) as min X, max X, min Y, max Y, and the lowest Z.
-    Private Function Blocks(ByVal name As String) As List(Of Double())
-        Dim res As New List(Of Double()), b As Double() = Nothing
-        Dim x, y, z As Double
-        Dim add = Sub(px As Double, py As Double, pz As Double)
-                      b(0) = Math.Min(b(0), px) : b(1) = Math.Max(b(1), px)
-                      b(2) = Math.Min(b(2), py) : b(3) = Math.Max(b(3), py) : b(4) = Math.Min(b(4), pz)
-                  End Sub
-        For Each l As String In File.ReadAllLines(Path.Combine(Dir, name))
-            If l.StartsWith("(----  NO") Then b = {1000000.0, -1000000.0, 1000000.0, -1000000.0, 1000000.0} : res.Add(b)
-            If l.StartsWith("(") Then Continue For
-            Dim w As New Dictionary(Of String, Double) From {{"X", x}, {"Y", y}, {"Z", z}}
-            For Each m As Match In Regex.Matches(l, "([XYZIJ])(-?[0-9.]+)")
-                w(m.Groups(1).Value) = Double.Parse(m.Groups(2).Value, Globalization.CultureInfo.InvariantCulture)
-            Next
-            If b IsNot Nothing And l.Contains("G03") Then
-                Dim cx As Double = x + w("I"), cy As Double = y + w("J"), r As Double = Math.Sqrt(w("I") ^ 2 + w("J") ^ 2)
-                Dim a0 As Double = Math.Atan2(y - cy, x - cx), sweep As Double = Math.Atan2(w("Y") - cy, w("X") - cx) - a0
-                If sweep <= 0 Then sweep += 2 * Math.PI
-                For k As Integer = 0 To 32
-                    add(cx + r * Math.Cos(a0 + sweep * k / 32), cy + r * Math.Sin(a0 + sweep * k / 32), w("Z"))
-                Next
-            End If
-            x = w("X") : y = w("Y") : z = w("Z")
-            If b IsNot Nothing And l.Contains("G01") Then add(x, y, z)
-        Next
-        Return res
-    End Function
-
     Private Function Text(ByVal name As String) As String
         Return String.Join("|", File.ReadAllLines(Path.Combine(Dir, name)))
     End Function
@@ -121,7 +89,7 @@ Public Class NagaAnaTests
         Assert.Equal({"データは 2 行です。", "完了！"}, seen)
         ' Row 1: X 10 +- 20, Y 20 +- 5; row 2 turned by 90: X 50 +- 5, Y -10 +- 20.
         For Each c In {({"R.nc", "-4.8"}), ({"F.nc", "-5"}), ({"C.nc", "0"})}
-            Dim b = Blocks(c(0))
+            Dim b = Blocks(Path.Combine(Dir, c(0)))
             Assert.Equal(2, b.Count)
             AssertBlock({-10, 30, 15, 25, CDbl(c(1))}, b(0))
             AssertBlock({45, 55, -30, 10, CDbl(c(1)) - 2}, b(1))
@@ -141,7 +109,7 @@ Public Class NagaAnaTests
             start.Checked = True
             Modal.Run(Sub() f.btnExe.PerformClick())
             For Each c In {({"R.nc", "-4.8"}), ({"F.nc", "-5"}), ({"C.nc", "0"})}
-                Dim b = Blocks(c(0))
+                Dim b = Blocks(Path.Combine(Dir, c(0)))
                 AssertBlock({-10, 30, 15, 25, CDbl(c(1))}, b(0))
                 AssertBlock({45, 55, -30, 10, CDbl(c(1)) - 2}, b(1))
             Next
@@ -211,7 +179,7 @@ Public Class NagaAnaTests
         For Each n As String In {"R.nc", "F.nc", "C.nc"}
             Assert.Contains("(WIDTH 32.000  LENGTH 12.000  CORNER 6.000 R)", Text(n))
             Assert.Contains("(WIDTH 40.000  LENGTH 20.000  CORNER 10.000 R)", Text(n))
-            AssertBlock({-10, 30, 10, 30, If(n = "R.nc", -4.8, If(n = "F.nc", -5, 0))}, Blocks(n)(0))
+            AssertBlock({-10, 30, 10, 30, If(n = "R.nc", -4.8, If(n = "F.nc", -5, 0))}, Blocks(Path.Combine(Dir, n))(0))
         Next
         Close(f)
     End Sub

@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports System.Text.RegularExpressions
-
 ''' <summary>The RECTANGLE2 window (FormSikakuana2): jobs W1 to W11 (W12 is in DeepCutTests).</summary>
 Public Class Sikakuana2Tests
     Implements IDisposable
@@ -53,22 +50,6 @@ Public Class Sikakuana2Tests
         Modal.Run(Sub() f.Close())
         f.Dispose()
     End Sub
-
-    ' X min, X max, Y min, Y max of the moves in block n ("(----  NO n  ----)") of an NC file,
-    ' without the closing return to X0 Y0.
-    Private Function Extent(ByVal name As String, ByVal n As Integer) As Double()
-        Dim xs As New List(Of Double), ys As New List(Of Double)
-        Dim inside As Boolean = False
-        For Each l As String In File.ReadAllLines(Path.Combine(Dir, name))
-            If l.StartsWith("(----  NO ") Then inside = (l = "(----  NO " & n & "  ----)")
-            If Not inside OrElse Not l.StartsWith("G0") OrElse l = "G00X0Y0" Then Continue For
-            For Each m As Match In Regex.Matches(l, "([XY])(-?[0-9.]+)")
-                Dim v As Double = Double.Parse(m.Groups(2).Value, CultureInfo.InvariantCulture)
-                If m.Groups(1).Value = "X" Then xs.Add(v) Else ys.Add(v)
-            Next
-        Next
-        Return {xs.Min(), xs.Max(), ys.Min(), ys.Max()}
-    End Function
 
     ' W1: closing saves Shikaku2.ini and ShikakuData2.ini; the next opening restores them, in English.
     <Fact>
@@ -141,8 +122,8 @@ Public Class Sikakuana2Tests
         Assert.Contains("G01G41X-68.828Y2.828Z-6.000D2", fi)
         Assert.Contains("G01G41X12.828Y33.828D1", c)
         For Each name In {"R.nc", "F.nc", "C.nc"}
-            Assert.Equal({-10.0, 30.0, 5.0, 35.0}, Extent(name, 1))
-            Assert.Equal({-70.0, -50.0, -20.0, 20.0}, Extent(name, 2))
+            Assert.Equal({-10.0, 30.0, 5.0, 35.0}, Blocks(Path.Combine(Dir, name))(0).Take(4))
+            Assert.Equal({-70.0, -50.0, -20.0, 20.0}, Blocks(Path.Combine(Dir, name))(1).Take(4))
         Next
     End Sub
 
@@ -206,7 +187,7 @@ Public Class Sikakuana2Tests
         For Each name In {"R.nc", "F.nc", "C.nc"}
             Dim t = File.ReadAllLines(Path.Combine(Dir, name))
             Assert.Equal(contours, t.Where(Function(l, i) l.StartsWith("(WIDTH") AndAlso t(i - 1).StartsWith("(-----")).ToArray())
-            Assert.Equal({-10.0, 30.0, 5.0, 35.0}, Extent(name, 1))
+            Assert.Equal({-10.0, 30.0, 5.0, 35.0}, Blocks(Path.Combine(Dir, name))(0).Take(4))
         Next
         Dim r = File.ReadAllLines(Path.Combine(Dir, "R.nc"))
         Assert.Contains("(HERICAL CUT - START LEFT UP)", r)

@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports System.Text.RegularExpressions
-
 ''' <summary>The RECTANGLE window (FormSikakuana): jobs W1 to W3, W6 to W11 and the island dialog D1.</summary>
 Public Class SikakuanaTests
     Implements IDisposable
@@ -46,25 +43,6 @@ Public Class SikakuanaTests
 
     Private Function Nc(ByVal name As String) As String
         Return Path.Combine(Dir, name)
-    End Function
-
-    ' For each row's block of an NC file: X min, X max, Y min, Y max and lowest Z of its G01/G03 moves.
-    Private Shared Function Blocks(ByVal file As String) As List(Of Double())
-        Dim result As New List(Of Double())
-        For Each line As String In IO.File.ReadAllLines(file)
-            If line.StartsWith("(----  NO") Then
-                result.Add({Double.MaxValue, Double.MinValue, Double.MaxValue, Double.MinValue, Double.MaxValue})
-            ElseIf result.Count > 0 AndAlso (line.StartsWith("G01") Or line.StartsWith("G03")) Then
-                Dim b As Double() = result.Last()
-                For Each m As Match In Regex.Matches(line, "([XYZ])(-?[0-9.]+)")
-                    Dim v As Double = Double.Parse(m.Groups(2).Value, CultureInfo.InvariantCulture)
-                    Dim k As Integer = "XYZ".IndexOf(m.Groups(1).Value) * 2
-                    b(k) = Math.Min(b(k), v)
-                    If k < 4 Then b(k + 1) = Math.Max(b(k + 1), v)
-                Next
-            End If
-        Next
-        Return result
     End Function
 
     <Fact>
