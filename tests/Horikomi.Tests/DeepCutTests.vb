@@ -3,21 +3,14 @@ Public Class DeepCutTests
     Implements IDisposable
 
     Private ReadOnly Inis As String() = {"Shikaku.ini", "ShikakuData.ini", "Shikaku2.ini", "ShikakuData2.ini"}
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "deep" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Dir As String = NewDir("deep")
 
     Public Sub New()
-        Curdr = Application.StartupPath
-        For Each f As String In Inis
-            File.Delete(Path.Combine(Curdr, f))
-        Next
-        Directory.CreateDirectory(Dir)
-        English = False
+        Clean(Inis)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As String In Inis
-            File.Delete(Path.Combine(Curdr, f))
-        Next
+        Clean(Inis)
         Directory.Delete(Dir, True)
     End Sub
 

@@ -2,18 +2,14 @@
 Public Class DrawTimeTests
     Implements IDisposable
 
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "drawtime")
+    Private ReadOnly Dir As String = NewDir("drawtime")
 
     Public Sub New()
-        Curdr = Application.StartupPath
-        English = False
-        Directory.CreateDirectory(Dir)
+        Clean("Shikaku.ini", "ShikakuData.ini", "File9")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As String In {"Shikaku.ini", "ShikakuData.ini", "File9"}
-            File.Delete(Path.Combine(Curdr, f))
-        Next
+        Clean("Shikaku.ini", "ShikakuData.ini", "File9")
         Directory.Delete(Dir, True)
     End Sub
 

@@ -2,24 +2,15 @@
 Public Class KeyTests
     Implements IDisposable
 
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "keytest" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Dir As String = NewDir("keytest")
 
     Public Sub New()
-        Curdr = Application.StartupPath
-        Clean()
-        Directory.CreateDirectory(Dir)
+        Clean("Keymizo.ini", "KeymizoData.ini")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Clean()
+        Clean("Keymizo.ini", "KeymizoData.ini")
         Directory.Delete(Dir, True)
-    End Sub
-
-    Private Sub Clean()
-        For Each f As String In {"Keymizo.ini", "KeymizoData.ini"}
-            File.Delete(Path.Combine(Curdr, f))
-        Next
-        English = False
     End Sub
 
     Private Function Open() As FormKey

@@ -2,20 +2,15 @@
 Public Class LcharacterTests
     Implements IDisposable
 
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "lchar" & Path.GetRandomFileName())
+    Private ReadOnly Dir As String = NewDir("lchar")
 
     Public Sub New()
-        Curdr = Application.StartupPath
-        Dispose()
-        Directory.CreateDirectory(Dir)
+        Clean("Lslot.ini", "LslotData.ini", "File9")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As String In {"Lslot.ini", "LslotData.ini", "File9"}
-            File.Delete(Path.Combine(Curdr, f))
-        Next
-        English = False
-        If Directory.Exists(Dir) Then Directory.Delete(Dir, True)
+        Clean("Lslot.ini", "LslotData.ini", "File9")
+        Directory.Delete(Dir, True)
     End Sub
 
     Private Function Open() As FormLcharacter

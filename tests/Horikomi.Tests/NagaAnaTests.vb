@@ -2,24 +2,15 @@
 Public Class NagaAnaTests
     Implements IDisposable
 
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "nagaana" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Dir As String = NewDir("nagaana")
 
     Public Sub New()
-        Curdr = Application.StartupPath
-        Cleanup()
-        Directory.CreateDirectory(Dir)
+        Clean("Nagaana.ini", "NagaanaData.ini")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Cleanup()
+        Clean("Nagaana.ini", "NagaanaData.ini")
         Directory.Delete(Dir, True)
-    End Sub
-
-    Private Sub Cleanup()
-        For Each f As String In {"Nagaana.ini", "NagaanaData.ini"}
-            File.Delete(Path.Combine(Curdr, f))
-        Next
-        English = False
     End Sub
 
     ' Opens the window and fills it: a long hole 40 long (width entry) and 10 across (length

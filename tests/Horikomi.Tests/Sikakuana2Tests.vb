@@ -2,7 +2,7 @@
 Public Class Sikakuana2Tests
     Implements IDisposable
 
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "sikaku2-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Dir As String = NewDir("sikaku2-")
     Private ReadOnly Inis As String() = {"Shikaku2.ini", "ShikakuData2.ini"}
 
     ' Grid rows X Y Z A W H R E F: a 40 x 30 pocket with corner R 5 at X10 Y20, rough depth 5,
@@ -11,20 +11,12 @@ Public Class Sikakuana2Tests
     Private Const Row2 As String = "-60 0 -2 90 40 20 5 3 4"
 
     Public Sub New()
-        Curdr = Application.StartupPath
-        For Each f As String In Inis
-            File.Delete(Path.Combine(Curdr, f))
-        Next
-        English = False
+        Clean(Inis)
         DeepMode = 0
-        Directory.CreateDirectory(Dir)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As String In Inis
-            File.Delete(Path.Combine(Curdr, f))
-        Next
-        English = False
+        Clean(Inis)
         Directory.Delete(Dir, True)
     End Sub
 

@@ -3,22 +3,14 @@ Public Class SikakuanaTests
     Implements IDisposable
 
     Private ReadOnly Inis As String() = {"Shikaku.ini", "ShikakuData.ini"}
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "sikaku" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Dir As String = NewDir("sikaku")
 
     Public Sub New()
-        Curdr = Application.StartupPath
-        For Each f As String In Inis
-            File.Delete(Path.Combine(Curdr, f))
-        Next
-        English = False
-        Directory.CreateDirectory(Dir)
+        Clean(Inis)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As String In Inis
-            File.Delete(Path.Combine(Curdr, f))
-        Next
-        English = False
+        Clean(Inis)
         Directory.Delete(Dir, True)
     End Sub
 

@@ -4,6 +4,22 @@ Imports System.Text.RegularExpressions
 ''' <summary>Helpers the window tests share.</summary>
 Public Module TestHelp
 
+    ''' <summary>Sets Curdr as FormMain does, deletes the named files in it and sets English back to False.</summary>
+    Public Sub Clean(ByVal ParamArray files As String())
+        Curdr = Application.StartupPath
+        For Each f As String In files
+            File.Delete(Path.Combine(Curdr, f))
+        Next
+        English = False
+    End Sub
+
+    ''' <summary>A new empty folder in the temp folder, its name starting with prefix.</summary>
+    Public Function NewDir(ByVal prefix As String) As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), prefix & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
     ''' <summary>Answers the island dialog (Dialog4kaku) with "Outside only".</summary>
     Public Sub OutsideOnly(ByVal d As Form)
         CType(d, Dialog4kaku).RbtnSoto.Checked = True
