@@ -201,9 +201,7 @@ Public Class KeyTests
     Public Sub W10_EditButtonsStartTheEditorWithTheFile()
         Dim editor = UseEditor
         Dim args = Path.Combine(Dir, "args.txt")
-        UseEditor = Path.Combine(Dir, "ed.sh")
-        File.WriteAllText(UseEditor, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> " & args & vbLf)
-        Process.Start("chmod", "+x " & UseEditor).WaitForExit()
+        UseEditor = FakeEditor(Dir)
         Try
             Dim f = Open()
             Fill(f)
@@ -211,10 +209,7 @@ Public Class KeyTests
             For Each b In {f.btnEditR, f.btnEditF, f.btnEditC}
                 b.PerformClick()
                 n += 1
-                For i = 1 To 100
-                    If File.Exists(args) AndAlso File.ReadAllLines(args).Length = n Then Exit For
-                    Threading.Thread.Sleep(50)
-                Next
+                WaitLines(args, n)
             Next
             Assert.Equal({Dir & "\r.nc", Dir & "\f.nc", Dir & "\c.nc"}, File.ReadAllLines(args))
             f.txtFile2.Text = ""

@@ -210,9 +210,7 @@ Public Class LcharacterTests
     <Fact>
     Public Sub EditButtonsStartTheEditorWithTheFile()
         Dim old = UseEditor
-        File.WriteAllText(Dir & "/ed.sh", "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> " & Dir & "/args" & vbLf)
-        Process.Start("chmod", "+x " & Dir & "/ed.sh").WaitForExit()
-        UseEditor = Dir & "/ed.sh"
+        UseEditor = FakeEditor(Dir)
         Try
             Using f = Open()
                 Fill(f)
@@ -220,11 +218,8 @@ Public Class LcharacterTests
                 f.btnEditF.PerformClick()
                 f.btnEditC.PerformClick()
             End Using
-            For i As Integer = 1 To 50
-                If File.Exists(Dir & "/args") AndAlso File.ReadAllLines(Dir & "/args").Length = 3 Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
-            Assert.Equal({Dir & "\c.nc", Dir & "\f.nc", Dir & "\r.nc"}, File.ReadAllLines(Dir & "/args").OrderBy(Function(l) l))
+            WaitLines(Dir & "/args.txt", 3)
+            Assert.Equal({Dir & "\c.nc", Dir & "\f.nc", Dir & "\r.nc"}, File.ReadAllLines(Dir & "/args.txt").OrderBy(Function(l) l))
         Finally
             UseEditor = old
         End Try

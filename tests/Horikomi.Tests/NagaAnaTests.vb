@@ -266,17 +266,12 @@ Public Class NagaAnaTests
     Public Sub EditButtonsStartTheEditorWithTheFilePath()
         Dim f = Open()
         Dim args = Path.Combine(Dir, "args.txt"), editor = UseEditor
-        UseEditor = Path.Combine(Dir, "ed.sh")
-        File.WriteAllText(UseEditor, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> '" & args & "'" & vbLf)
-        Process.Start("chmod", "+x " & UseEditor).WaitForExit()
+        UseEditor = FakeEditor(Dir)
         Try
             For Each b As Button In {f.btnEditR, f.btnEditF, f.btnEditC}
                 b.PerformClick()
             Next
-            For i As Integer = 1 To 50
-                If File.Exists(args) AndAlso File.ReadAllLines(args).Length = 3 Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
+            WaitLines(args, 3)
             Assert.Equal({Dir & "\C.nc", Dir & "\F.nc", Dir & "\R.nc"}, File.ReadAllLines(args).OrderBy(Function(l) l).ToArray())
         Finally
             UseEditor = editor

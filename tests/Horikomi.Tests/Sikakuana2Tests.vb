@@ -247,19 +247,14 @@ Public Class Sikakuana2Tests
     ' W10: each Edit button starts the editor set in Parameter with its file's path.
     <Fact>
     Public Sub EditButtonsStartTheEditorWithTheFile()
-        Dim script = Path.Combine(Dir, "editor.sh"), args = Path.Combine(Dir, "args.txt")
-        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & args & "'" & vbLf)
-        Diagnostics.Process.Start("chmod", "+x " & script).WaitForExit()
+        Dim args = Path.Combine(Dir, "args.txt")
         Dim editor = UseEditor
-        UseEditor = script
+        UseEditor = FakeEditor(Dir)
         Try
             Dim f = Open()
             f.btnEditR.PerformClick() : f.btnEditF.PerformClick() : f.btnEditC.PerformClick()
             Close(f)
-            Dim wait = Diagnostics.Stopwatch.StartNew()
-            Do Until File.Exists(args) AndAlso File.ReadAllLines(args).Length = 3 Or wait.ElapsedMilliseconds > 5000
-                Threading.Thread.Sleep(50)
-            Loop
+            WaitLines(args, 3)
             Assert.Equal({Dir & "\C.nc", Dir & "\F.nc", Dir & "\R.nc"}, File.ReadAllLines(args).OrderBy(Function(l) l).ToArray())
         Finally
             UseEditor = editor

@@ -239,21 +239,16 @@ Public Class SikakuanaTests
 
     <Fact>
     Public Sub W10_EditButtonsStartTheEditorWithTheFilePath()
-        Dim script = Nc("editor.sh"), log = Nc("editor.log")
-        File.WriteAllText(script, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> " & log & vbLf)
-        Process.Start("chmod", "+x " & script).WaitForExit()
+        Dim log = Nc("args.txt")
         Dim keep = UseEditor
-        UseEditor = script
+        UseEditor = FakeEditor(Dir)
         Try
             Using f = Open()
                 Fill(f)
                 f.btnEditR.PerformClick()
                 f.btnEditF.PerformClick()
                 f.btnEditC.PerformClick()
-                Dim t = Date.Now
-                Do While (Not File.Exists(log) OrElse File.ReadAllLines(log).Length < 3) AndAlso Date.Now < t.AddSeconds(10)
-                    Threading.Thread.Sleep(100)
-                Loop
+                WaitLines(log, 3)
                 Assert.Equal({Dir & "\c.nc", Dir & "\f.nc", Dir & "\r.nc"}, File.ReadAllLines(log).OrderBy(Function(l) l))
                 f.txtFile.Text = ""
                 Assert.Equal({"ディレクトリとファイル名を埋めてください。"}, Modal.Messages(Modal.Run(Sub() f.btnEditR.PerformClick())))

@@ -20,6 +20,25 @@ Public Module TestHelp
         Return d
     End Function
 
+    ''' <summary>
+    ''' Writes into dir an editor script (to set as UseEditor) that adds each of its arguments as a
+    ''' line to dir/args.txt; gives back its path.
+    ''' </summary>
+    Public Function FakeEditor(ByVal dir As String) As String
+        Dim script As String = Path.Combine(dir, "ed.sh")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> '" & Path.Combine(dir, "args.txt") & "'" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & script).WaitForExit()
+        Return script
+    End Function
+
+    ''' <summary>Waits (up to 10 s) until the file log has n lines.</summary>
+    Public Sub WaitLines(ByVal log As String, ByVal n As Integer)
+        Dim wait = Diagnostics.Stopwatch.StartNew()
+        Do Until File.Exists(log) AndAlso File.ReadAllLines(log).Length >= n OrElse wait.ElapsedMilliseconds > 10000
+            Threading.Thread.Sleep(50)
+        Loop
+    End Sub
+
     ''' <summary>Answers the island dialog (Dialog4kaku) with "Outside only".</summary>
     Public Sub OutsideOnly(ByVal d As Form)
         CType(d, Dialog4kaku).RbtnSoto.Checked = True
