@@ -31,11 +31,6 @@ Public Class NagaAnaTests
         Return f
     End Function
 
-    Private Sub Close(ByVal f As FormNagaAna)
-        Modal.Run(Sub() f.Close())
-        f.Dispose()
-    End Sub
-
     Private Function Text(ByVal name As String) As String
         Return String.Join("|", File.ReadAllLines(Path.Combine(Dir, name)))
     End Function

@@ -38,11 +38,6 @@ Public Class Sikakuana2Tests
         Return f
     End Function
 
-    Private Shared Sub Close(ByVal f As FormSikakuana2)
-        Modal.Run(Sub() f.Close())
-        f.Dispose()
-    End Sub
-
     ' W1: closing saves Shikaku2.ini and ShikakuData2.ini; the next opening restores them, in English.
     <Fact>
     Public Sub ClosingSavesAndOpeningRestoresInEnglish()

@@ -39,6 +39,12 @@ Public Module TestHelp
         Loop
     End Sub
 
+    ''' <summary>Closes the window (answering what it shows) and disposes it.</summary>
+    Public Sub Close(ByVal f As Form)
+        Modal.Run(Sub() f.Close())
+        f.Dispose()
+    End Sub
+
     ''' <summary>Answers the island dialog (Dialog4kaku) with "Outside only".</summary>
     Public Sub OutsideOnly(ByVal d As Form)
         CType(d, Dialog4kaku).RbtnSoto.Checked = True
