@@ -1,24 +1,23 @@
 ''' <summary>
-''' The extent of the points given to pnt since the last clear: the outline's corners, widened by
-''' the tool radius, which the graph window is scaled to. Count is 0 when no point was given.
+''' The XY extent of the points given to pnt since the last clear: the outline's corners, widened
+''' by the tool radius, which the graph window is scaled to. Count is 0 when no point was given.
 ''' </summary>
 Public Class ZukeiArea
 
     Public Count As Integer
-    Public XMin, XMax, YMin, YMax, ZMin, ZMax As Double
+    Public XMin, XMax, YMin, YMax As Double
 
     Public Sub clear()
         Count = 0
-        XMin = 0 : XMax = 0 : YMin = 0 : YMax = 0 : ZMin = 0 : ZMax = 0
     End Sub
 
+    ' z, the height of the point, plays no part in the XY extent.
     Public Sub pnt(ByVal x As Double, ByVal y As Double, ByVal z As Double)
         If Count = 0 Then
-            XMin = x : XMax = x : YMin = y : YMax = y : ZMin = z : ZMax = z
+            XMin = x : XMax = x : YMin = y : YMax = y
         Else
             XMin = Math.Min(XMin, x) : XMax = Math.Max(XMax, x)
             YMin = Math.Min(YMin, y) : YMax = Math.Max(YMax, y)
-            ZMin = Math.Min(ZMin, z) : ZMax = Math.Max(ZMax, z)
         End If
         Count = Count + 1
     End Sub
