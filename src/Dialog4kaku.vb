@@ -7,10 +7,18 @@ Public Class Dialog4kaku
             SimaKakou = 0
             TeimenSiage = 0
         ElseIf RbtnAll.Checked Then
+            If Not IsNumeric(txt1stHaba.Text) Or Not IsNumeric(txtStdHaba.Text) Or Not IsNumeric(txtMaxHaba.Text) Then
+                If English Then
+                    MsgBox("Input numeric values for the widths.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("幅には数値を入力して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+
+                Exit Sub
+            End If
             SimaKakou = 1
-            ' SimaKakou and the widths are stored before any check runs, so an Exit Sub below
-            ' keeps the dialog open with these new values already written. CDbl throws on empty or
-            ' non-numeric text.
+            ' SimaKakou and the widths are stored before the range checks run, so an Exit Sub below
+            ' keeps the dialog open with these new values already written.
             SimaHaba = CDbl(txt1stHaba.Text)
             StdHaba = CDbl(txtStdHaba.Text)
             MaxHaba = CDbl(txtMaxHaba.Text)
