@@ -199,7 +199,7 @@ Partial Public Class FormLcharacter
             Dim data As Integer
             ' Each slot row is saved as one line of four numbers separated by single spaces: X Y Z
             ' Angle.
-            Dim sw As New System.IO.StreamWriter(Curdr + "\LslotData.ini")
+            Using sw As New System.IO.StreamWriter(Curdr + "\LslotData.ini")
             Num2 = DataGridView1.RowCount
             For data = 0 To Num2 - 1
                 Xv = CDbl(DataGridView1.Item(0, data).Value)
@@ -215,7 +215,7 @@ Partial Public Class FormLcharacter
                 ' reads back correctly under the same locale.
                 sw.WriteLine((CStr(Xv)) + " " + (CStr(Yv)) + " " + (CStr(Zv)) + " " + (CStr(Av)))
             Next
-            sw.Close()
+            End Using
         Catch exp As Exception
             If English = True Then
                 MsgBox((Curdr + "Lslot.ini or LslotData.ini file is can't Write." + vbCrLf + exp.Message), , "Error!")
@@ -234,7 +234,7 @@ Partial Public Class FormLcharacter
 
         Try
             If IO.File.Exists(Curdr + "\Lslot.ini") = True Then
-                Dim sr As New System.IO.StreamReader(Curdr + "\Lslot.ini")
+                Using sr As New System.IO.StreamReader(Curdr + "\Lslot.ini")
 
                 txtDia.Text = sr.ReadLine
                 txtD.Text = sr.ReadLine
@@ -294,12 +294,12 @@ Partial Public Class FormLcharacter
                 txtFile.Text = sr.ReadLine
                 txtFile2.Text = sr.ReadLine
                 txtFile3.Text = sr.ReadLine
-                sr.Close()
+                End Using
             End If
 
             'L スロットのデータを読み込む
             If IO.File.Exists(Curdr + "\LslotData.ini") = True Then
-                Dim sr As New System.IO.StreamReader(Curdr + "\LslotData.ini")
+                Using sr As New System.IO.StreamReader(Curdr + "\LslotData.ini")
                 Dim Line As String
                 Dim st() As String
                 ' r indexes the row just added, which assumes the grid is empty when the load
@@ -321,7 +321,7 @@ Partial Public Class FormLcharacter
                     DataGridView1.Item(3, r).Value = CDbl(st(3))
                     r = r + 1
                 Loop
-                sr.Close()
+                End Using
 
             End If
 
@@ -441,6 +441,7 @@ Partial Public Class FormLcharacter
 
         'グラフィック表示
         Call fm.ShowDialog()
+        fm.Dispose()
 
     End Sub
 
@@ -475,6 +476,7 @@ Partial Public Class FormLcharacter
 
         'グラフィック表示
         Call fm.ShowDialog()
+        fm.Dispose()
 
     End Sub
 
@@ -511,6 +513,7 @@ Partial Public Class FormLcharacter
 
         'グラフィック表示
         Call fm.ShowDialog()
+        fm.Dispose()
 
     End Sub
 
