@@ -214,6 +214,10 @@ Partial Public Class FormKey
         Catch ex As Exception
             ' Any exception ends the run here, so files after the failing one are not written.
             MsgBox(ex.Message)
+        Finally
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
         End Try
     End Sub
 
