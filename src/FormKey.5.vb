@@ -393,7 +393,7 @@ Partial Public Class FormKey
 
             sw3.Close()
 
-            Dim sw As New StreamWriter(Curdr & "\KeymizoData.ini")
+            Using sw As New StreamWriter(Curdr & "\KeymizoData.ini")
             ' This loop overwrites the shared Xv, Yv, Zv and Av fields with each row it saves.
             Num2 = DataGridView1.RowCount
             For i = 0 To Num2 - 1
@@ -411,6 +411,7 @@ Partial Public Class FormKey
             Next
 
             sw.Close()
+            End Using
         Catch ex As Exception
             If English = True Then
                 MsgBox(Curdr & "Keymizo.ini or KeymizoData.ini file is can't Write." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Error!")
@@ -432,7 +433,7 @@ Partial Public Class FormKey
         Try
             If File.Exists(Curdr & "\Keymizo.ini") Then
                 '設定ファイルの内容を各コントロールにロードする
-                Dim sr3 As New StreamReader(Curdr & "\Keymizo.ini")
+                Using sr3 As New StreamReader(Curdr & "\Keymizo.ini")
 
                 txtDia.Text = sr3.ReadLine()
                 txtD.Text = sr3.ReadLine()
@@ -506,11 +507,12 @@ Partial Public Class FormKey
                 txtFile2.Text = sr3.ReadLine()
                 txtFile3.Text = sr3.ReadLine()
                 sr3.Close()
+                End Using
             End If
 
             If File.Exists(Curdr & "\KeymizoData.ini") Then
                 '  DataGridViewにテキストファイルの内容をロードする
-                Dim sr As New StreamReader(Curdr & "\KeymizoData.ini")
+                Using sr As New StreamReader(Curdr & "\KeymizoData.ini")
                 ' i counts from 0, so rows are filled by index on the basis that the grid starts
                 ' empty.
                 i = 0
@@ -534,6 +536,7 @@ Partial Public Class FormKey
 
                 'テキストファイルを閉じる
                 sr.Close()
+                End Using
             End If
 
             ' The English texts are inside the same Try, so a read error above leaves the labels
@@ -647,6 +650,7 @@ Partial Public Class FormKey
             Exit Sub
         End If
         FormGraphCircle1.ShowDialog()
+        FormGraphCircle1.Dispose()
     End Sub
 
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click
@@ -678,6 +682,7 @@ Partial Public Class FormKey
         End If
 
         FormGraphCircle1.ShowDialog()
+        FormGraphCircle1.Dispose()
 
     End Sub
 
@@ -709,6 +714,7 @@ Partial Public Class FormKey
             Exit Sub
         End If
         FormGraphCircle1.ShowDialog()
+        FormGraphCircle1.Dispose()
     End Sub
 
 
