@@ -15,6 +15,7 @@ Partial Public Class FormKey
         Dim ZukeiZ As Double
 
         Ssw = New StreamWriter(Curdr + "\File9")
+        Try
         Area1.clear()
         For i = 0 To Num - 1
             Xv = DataGridView1(0, i).Value
@@ -69,7 +70,9 @@ Partial Public Class FormKey
         ' The -9999 line is written once after all rows, so with Num = 0 the file holds only this
         ' line.
         Ssw.WriteLine("-9999")
-        Ssw.Close()
+        Finally
+            Ssw.Close()
+        End Try
     End Sub
 
 
@@ -88,9 +91,14 @@ Partial Public Class FormKey
             Exit Sub
         End If
         ' The text converts implicitly under Option Strict Off, and non-numeric entry raises
-        ' InvalidCastException, since this handler has no Try.
-        If TextZ.Text <> "" Then ZZ = TextZ.Text
-        If TextA.Text <> "" Then AA = TextA.Text
+        ' InvalidCastException, which is shown and ends the handler.
+        Try
+            If TextZ.Text <> "" Then ZZ = TextZ.Text
+            If TextA.Text <> "" Then AA = TextA.Text
+        Catch ex As InvalidCastException
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
 
         ' Num is left holding this count, and ZukeiPlot loops over rows 0 to Num - 1, so it covers
         ' the same rows.
@@ -170,6 +178,7 @@ Partial Public Class FormKey
             ' cnt starts at RowCount - 1, the index Rows.Add gives the new row when the grid keeps
             ' a trailing new-row line.
             Dim cnt As Integer = DataGridView1.RowCount - 1
+            Dim cnt0 As Integer = cnt
             Do
                 LinA = Ssr.ReadLine
                 If LinA Is Nothing Then Exit Do
@@ -189,13 +198,13 @@ Partial Public Class FormKey
             Loop Until LinA Is Nothing
             Ssr.Close()
             If English Then
-                MsgBox(cnt & " lines are read.")
+                MsgBox((cnt - cnt0) & " lines are read.")
             Else
-                MsgBox(cnt & " 件読み込みました。")
+                MsgBox((cnt - cnt0) & " 件読み込みました。")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
             Exit Sub
         End Try
     End Sub
@@ -321,6 +330,7 @@ Partial Public Class FormKey
 
         newform.LblFile.Text = txtFile.Text
         newform.ShowDialog()
+        newform.Dispose()
     End Sub
 
 
@@ -352,11 +362,12 @@ Partial Public Class FormKey
 
         newform.LblFile.Text = txtFile2.Text
         newform.ShowDialog()
+        newform.Dispose()
     End Sub
 
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
         Dim i As Integer
-        Dim Ssw2 As StreamWriter
+        Dim Ssw2 As StreamWriter = Nothing
 
         Try
             SaveFileDialog1.FileName = "KeyData"
@@ -381,6 +392,7 @@ Partial Public Class FormKey
             Next
             Ssw2.Close()
         Catch ex As Exception
+            If Ssw2 IsNot Nothing Then Ssw2.Close()
             MsgBox(ex.Message)
             Exit Sub
         End Try
