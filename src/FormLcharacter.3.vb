@@ -5,8 +5,7 @@ Partial Public Class FormLcharacter
 
     Private Sub btnExe_Click(sender As System.Object, e As System.EventArgs) Handles btnExe.Click
         Dim NC As Integer
-        ' Passes use indexes 1 to NC, so NC above 20 throws and is caught by the Try of this
-        ' method.
+        ' Passes use indexes 1 to NC; the arrays are resized to NC once it is known.
         Dim TateA(20), YokoA(20), CornerA(20) As Double
         Dim xx As Integer
         ' These locals hide the fields of the same name within this method only. Kakudo reads the
@@ -94,6 +93,7 @@ Partial Public Class FormLcharacter
                     NC = NC + 1
                     Cpich = TateX / NC
                 End If
+                ReDim TateA(NC), YokoA(NC), CornerA(NC)
 
                 '配列に格納
                 tcalc = Tate
@@ -241,7 +241,10 @@ Partial Public Class FormLcharacter
                         Setcornerr = CornerA(xx)
                         ' The first pass approaches and plunges, middle passes stay at depth, and
                         ' only the last pass repeats Kaisu times and retracts.
-                        If xx = 1 Then
+                        If NC = 1 Then
+                            KaisuA = Kaisu
+                            Zflag = 0
+                        ElseIf xx = 1 Then
                             KaisuA = 1
                             Zflag = 1
                         ElseIf xx = NC Then
@@ -361,6 +364,9 @@ Partial Public Class FormLcharacter
             End If
 
         Catch ex As Exception
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
