@@ -16,13 +16,18 @@ Partial Public Class FormLcharacter
         End If
         Dim Data1 As Double
         Dim Data2 As Double
-        If Not TextZ.Text = "" Then
-            ' CDbl throws on non-numeric text, and there is no handler here.
-            Data1 = CDbl(TextZ.Text)
-        End If
-        If Not TextA.Text = "" Then
-            Data2 = CDbl(TextA.Text)
-        End If
+        Try
+            If Not TextZ.Text = "" Then
+                ' CDbl throws on non-numeric text; the message is shown and nothing is changed.
+                Data1 = CDbl(TextZ.Text)
+            End If
+            If Not TextA.Text = "" Then
+                Data2 = CDbl(TextA.Text)
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
         Num = 0      'No data
         Num2 = DataGridView1.RowCount             ' 最大行
         For i As Integer = 0 To Num2 - 1
@@ -104,6 +109,7 @@ Partial Public Class FormLcharacter
             Ssr = New StreamReader(FName)
             Dim cnt As Integer
             cnt = Me.DataGridView1.RowCount - 1
+            Dim cnt0 As Integer = cnt
             Do
                 Gdata = Ssr.ReadLine '１行読み込み
 
@@ -127,13 +133,13 @@ NEXTDATA:
             Ssr.Close()
             'データ件数チェック
             If English Then
-                MsgBox(cnt & " lines are read.")
+                MsgBox((cnt - cnt0) & " lines are read.")
             Else
-                MsgBox(cnt & " 件読み込みました。")
+                MsgBox((cnt - cnt0) & " 件読み込みました。")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
     End Sub
 
@@ -253,6 +259,7 @@ NEXTDATA:
         End If
         FormX.LblFile.Text = txtFile.Text
         FormX.ShowDialog()
+        FormX.Dispose()
 
     End Sub
 
@@ -286,11 +293,12 @@ NEXTDATA:
         End If
         FormX.LblFile.Text = txtFile2.Text
         FormX.ShowDialog()
+        FormX.Dispose()
 
     End Sub
 
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
-        Dim sw As StreamWriter
+        Dim sw As StreamWriter = Nothing
         Dim i As Integer
         Try
             ' This is only the default name offered in the dialog; the user can change it.
@@ -315,6 +323,7 @@ NEXTDATA:
 
             sw.Close()
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
