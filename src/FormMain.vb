@@ -2,6 +2,7 @@ Imports System.Threading
 Imports System.IO
 Public Class FormMain
     Private objMutex As Threading.Mutex
+    Private mutexOwned As Boolean
     Private Sub btnEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnd.Click
 
         ' Close runs FormClosing, which saves the parameters. Exit then ends any non-modal windows
@@ -11,9 +12,13 @@ Public Class FormMain
     End Sub
 
     Private Sub FormMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Overwrites Parameter.ini on every close. The nine lines must stay in the same order and
-        ' types as the reader in FormMain_Load, or the next start will assign wrong fields or
-        ' fail.
+        ' Overwrites Parameter.ini on every close of the copy that owns the mutex. The nine lines
+        ' must stay in the same order and types as the reader in FormMain_Load, or the next start
+        ' will assign wrong fields or fail.
+        If mutexOwned = False Then
+            objMutex.Close()
+            Return
+        End If
         Dim fs As New System.IO.StreamWriter(Curdr + "\Parameter.ini")
         fs.WriteLine(UseEditor)
         fs.WriteLine(FastX)
@@ -25,6 +30,7 @@ Public Class FormMain
         fs.WriteLine(StdHi)
         fs.WriteLine(MaxHi)
         fs.Close()
+        objMutex.ReleaseMutex()
         objMutex.Close()
     End Sub
 
@@ -32,7 +38,8 @@ Public Class FormMain
         ' The named mutex allows one running copy per machine. WaitOne(0) returns at once, giving
         ' False when another process already owns the name "Horikomi".
         objMutex = New Threading.Mutex(False, "Horikomi")
-        If objMutex.WaitOne(0, False) = False Then
+        mutexOwned = objMutex.WaitOne(0, False)
+        If mutexOwned = False Then
             ' English has not yet been read from Language.ini here, so this message uses the value
             ' English held before loading.
             If English = True Then
@@ -41,8 +48,9 @@ Public Class FormMain
                 MessageBox.Show("すでにアプリケーションが起動しています。")
             End If
             Me.Close()
+            Exit Sub
         End If
-        Dim fs As System.IO.StreamReader
+        Dim fs As System.IO.StreamReader = Nothing
         Try
             Curdr = Windows.Forms.Application.StartupPath
             If System.IO.File.Exists(Curdr + "\Language.ini") = True Then
@@ -93,6 +101,7 @@ Public Class FormMain
             ' screen.
             Call Hyoji()
         Catch ex As Exception
+            If fs IsNot Nothing Then fs.Close()
             MsgBox(Curdr + "\Language.iniまたは、Parameter.iniファイルが読めません。" + vbCrLf + ex.Message)
         End Try
 
@@ -103,6 +112,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnSikaku2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSikaku2.Click
@@ -110,6 +120,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
 
     End Sub
 
@@ -118,6 +129,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnNagaana_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNagaana.Click
@@ -125,6 +137,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKey.Click
@@ -132,6 +145,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnKey2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKey2.Click
@@ -139,6 +153,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnAngle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAngle.Click
@@ -162,6 +177,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnUmizo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUmizo.Click
@@ -169,6 +185,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnLchara_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLchara.Click
@@ -176,6 +193,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLine.Click
@@ -183,6 +201,7 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnNcDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNcDisp.Click
@@ -190,12 +209,14 @@ Public Class FormMain
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub btnMainte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMainte.Click
         ' Opens without the rights check that the machining forms use.
         Dim Form As New UserFormMente
         Form.ShowDialog()
+        Form.Dispose()
     End Sub
 
     Private Sub btnEnglish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnglish.Click
@@ -274,6 +295,7 @@ Public Class FormMain
         ' Opens without a rights check. The values it changes reach Parameter.ini only when the
         ' main form closes.
         Form.ShowDialog()
+        Form.Dispose()
     End Sub
 
 
