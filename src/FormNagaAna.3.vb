@@ -96,8 +96,9 @@ Partial Public Class FormNagaAna
                 End If
 
                 ' The extra entry is the full outer contour at a = Zyozougen. XX, YY and RR are
-                ' sized 0 to 20, so Zyozougen above 20 throws IndexOutOfRangeException.
+                ' sized so that Zyozougen is their upper bound.
                 Zyozougen = Zyozougen + 1
+                ReDim XX(Zyozougen), YY(Zyozougen), RR(Zyozougen)
 
                 ry = Tate
                 rx = Yoko
@@ -383,7 +384,10 @@ Partial Public Class FormNagaAna
 
         Catch ex As Exception
             ' Any failure, including a grid cell that cannot convert to Double, ends all three
-            ' passes here and shows only the message.
+            ' passes here, closes the writers and shows the message.
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
             MsgBox(ex.Message)
 
         End Try
