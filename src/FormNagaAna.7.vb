@@ -17,13 +17,18 @@ Partial Public Class FormNagaAna
         Dim Zvalue As Double
         Dim AR As Double
 
-        If TextZ.Text <> "" Then
-            Zvalue = TextZ.Text
-        End If
+        Try
+            If TextZ.Text <> "" Then
+                Zvalue = TextZ.Text
+            End If
 
-        If TextA.Text <> "" Then
-            AR = TextA.Text
-        End If
+            If TextA.Text <> "" Then
+                AR = TextA.Text
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
 
 
         ' Count rows up to the first one whose X, Y, Z and A are all zero. That row marks the end
@@ -119,6 +124,7 @@ Partial Public Class FormNagaAna
             ' Loaded rows are placed after the rows already in the grid, starting at the last
             ' index before Rows.Add.
             SKcounter = DataGridView1.RowCount - 1
+            Dim SKcounter0 As Integer = SKcounter
 
             Do
 
@@ -147,16 +153,16 @@ Continu:
             Loop Until ReadData Is Nothing
             Ssr.Close()
             If English Then
-                ' SKcounter is the next free row index, so this count includes rows that were
-                ' already in the grid.
-                MsgBox(SKcounter & " lines are read.")
+                ' SKcounter is the next free row index, so the rows that were already in the grid
+                ' are taken off the count.
+                MsgBox((SKcounter - SKcounter0) & " lines are read.")
             Else
-                MsgBox(SKcounter & " 件読み込みました。")
+                MsgBox((SKcounter - SKcounter0) & " 件読み込みました。")
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
     End Sub
 
@@ -273,6 +279,7 @@ Continu:
         End If
         frmt.LblFile.Text = txtFile.Text
         frmt.ShowDialog()
+        frmt.Dispose()
     End Sub
 
     Private Sub BtnTimeS_Click(sender As Object, e As EventArgs) Handles BtnTimeS.Click
@@ -302,6 +309,7 @@ Continu:
         End If
         frmt.LblFile.Text = txtFile2.Text
         frmt.ShowDialog()
+        frmt.Dispose()
     End Sub
 
     Private Sub btnWrite_Click(sender As Object, e As EventArgs) Handles btnWrite.Click
@@ -311,7 +319,7 @@ Continu:
                 Exit Sub
             End If
             Dim i As Integer
-            Dim sw As New System.IO.StreamWriter(SaveFileDialog1.FileName)
+            Using sw As New System.IO.StreamWriter(SaveFileDialog1.FileName)
             Num2 = DataGridView1.RowCount
             For i = 0 To Num2 - 1
                 Xv = DataGridView1.Item(0, i).Value
@@ -327,6 +335,7 @@ Continu:
                 sw.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next
             sw.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message)

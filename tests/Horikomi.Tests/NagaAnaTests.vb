@@ -216,7 +216,7 @@ Public Class NagaAnaTests
         f.rbnNoNC.Checked = True : f.rbnUnit100.Checked = True
         Assert.Equal({"2 件読み込みました。"}, Modal.Messages(Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, plain))))
         f.rbnNC.Checked = True : f.rbnUnit1000.Checked = True
-        Assert.Equal({"4 件読み込みました。"}, Modal.Messages(Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, nc))))
+        Assert.Equal({"2 件読み込みました。"}, Modal.Messages(Modal.Run(Sub() f.btnRead.PerformClick(), Modal.ChooseFile(f.OpenFileDialog1, nc))))
         Assert.Equal({"12.5 2.5 -3 45", "10 20 0 0", "12.5 -3 0 0", "1.5 2 -1 90"}, GridRows(f.DataGridView1))
         Close(f)
     End Sub
