@@ -16,6 +16,7 @@ Partial Public Class FormNagaAna
             Dim swFile As System.IO.StreamWriter
             'ファイルを開く
             swFile = New System.IO.StreamWriter(Curdr & "\Nagaana.ini")
+            Using swFile
 
             swFile.WriteLine(txtDia.Text)
             swFile.WriteLine(txtD.Text)
@@ -82,10 +83,12 @@ Partial Public Class FormNagaAna
             swFile.WriteLine(txtFile3.Text)
 
             swFile.Close()
+            End Using
 
             Dim swFile2 As System.IO.StreamWriter
             'ファイルを開く
             swFile2 = New System.IO.StreamWriter(Curdr & "\NagaanaData.ini")
+            Using swFile2
 
             ' Rows are saved up to, but not including, the first row whose four values are all
             ' zero, and any rows after it are lost. Each line holds X Y Z A separated by single
@@ -105,6 +108,7 @@ Partial Public Class FormNagaAna
             Next i
 
             swFile2.Close()
+            End Using
         Catch ex As Exception
             If English = True Then
                 MsgBox(Curdr & "Nagaana.ini or NagaanaData.ini file is can't Write." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Error!")
@@ -121,7 +125,7 @@ Partial Public Class FormNagaAna
         Try
             'ファイル読み込み
             If System.IO.File.Exists(Curdr & "\Nagaana.ini") = True Then
-                Dim sr1 As New System.IO.StreamReader(Curdr & "\Nagaana.ini")
+                Using sr1 As New System.IO.StreamReader(Curdr & "\Nagaana.ini")
                 txtDia.Text = sr1.ReadLine
                 txtD.Text = sr1.ReadLine
                 txtPitch.Text = sr1.ReadLine
@@ -196,6 +200,7 @@ Partial Public Class FormNagaAna
                 txtFile3.Text = sr1.ReadLine
 
                 sr1.Close()
+                End Using
             End If
 
             Dim str As String
@@ -203,6 +208,7 @@ Partial Public Class FormNagaAna
             Dim strArr() As String
             If System.IO.File.Exists(Curdr & "\NagaanaData.ini") = True Then
                 Dim sr2 As New System.IO.StreamReader(Curdr & "\NagaanaData.ini")
+                Using sr2
                 number = 0
                 Do
                     str = sr2.ReadLine
@@ -223,6 +229,7 @@ Partial Public Class FormNagaAna
                     number = number + 1
                 Loop
                 sr2.Close()
+                End Using
             End If
             ' Captions change only for English; otherwise they stay as set on the form.
             If English = True Then
@@ -302,7 +309,7 @@ Partial Public Class FormNagaAna
     End Sub
 
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click
-        Dim NewForm As New FormGraphCircle
+        Using NewForm As New FormGraphCircle
         Dim msg As String
         ' Nothing happens when analysis(0) returns False. FilePath is tested only after that call,
         ' so it must hold the roughing file path by then.
@@ -336,10 +343,11 @@ Partial Public Class FormNagaAna
             End If
             NewForm.ShowDialog()
         End If
+        End Using
     End Sub
 
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click
-        Dim NewForm As New FormGraphCircle
+        Using NewForm As New FormGraphCircle
         Dim msg As String
         If analysis(0) = False Then
         Else
@@ -370,10 +378,11 @@ Partial Public Class FormNagaAna
             End If
             NewForm.ShowDialog()
         End If
+        End Using
     End Sub
 
     Private Sub btnKakunin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKakunin.Click
-        Dim NewForm As New FormGraphCircle
+        Using NewForm As New FormGraphCircle
         Dim msg As String
         If analysis(0) = False Then
         Else
@@ -404,6 +413,7 @@ Partial Public Class FormNagaAna
             End If
             NewForm.ShowDialog()
         End If
+        End Using
     End Sub
 
     ''' <summary>
