@@ -62,6 +62,7 @@ Partial Public Class FormSikakuana
         End If
         FormNcTimeSub.LblFile.Text = txtFile.Text
         FormNcTimeSub.ShowDialog()
+        FormNcTimeSub.Dispose()
 
     End Sub
 
@@ -92,6 +93,7 @@ Partial Public Class FormSikakuana
         End If
         FormNcTimeSub.LblFile.Text = txtFile2.Text
         FormNcTimeSub.ShowDialog()
+        FormNcTimeSub.Dispose()
 
     End Sub
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
@@ -101,7 +103,7 @@ Partial Public Class FormSikakuana
             If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
-            Dim s As IO.StreamWriter = New IO.StreamWriter(SaveFileDialog1.FileName)
+            Using s As IO.StreamWriter = New IO.StreamWriter(SaveFileDialog1.FileName)
             ' RowCount counts every grid row. Only the leading rows up to the first all-zero row
             ' reach the file.
             Num2 = DataGridView1.RowCount
@@ -117,6 +119,7 @@ Partial Public Class FormSikakuana
                 s.WriteLine(CStr(Xv) & " " & CStr(Yv) & " " & CStr(Zv) & " " & CStr(Av))
             Next
             s.Close()
+            End Using
         Catch ex As Exception
             ' A cell that cannot convert to Double, or a file that cannot be written, ends up
             ' here.
@@ -128,6 +131,7 @@ Partial Public Class FormSikakuana
     Private Sub BtnSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSet.Click
         Dim FormSub As New FormDeepSet
         FormSub.ShowDialog()
+        FormSub.Dispose()
     End Sub
 
     ''' <summary>
