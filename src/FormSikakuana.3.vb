@@ -115,9 +115,10 @@ Partial Public Class FormSikakuana
                     Mhen2 = Mhen1 / SimaKai
                 End If
 
-                ' One more entry holds the full-size pocket, so the example gives SimaKai 5. It
-                ' must stay at or below 20, the upper bound of the Sima arrays.
+                ' One more entry holds the full-size pocket, so the example gives SimaKai 5. The
+                ' Sima arrays are sized so that SimaKai is their upper bound.
                 SimaKai = SimaKai + 1
+                ReDim SimaTate(SimaKai), SimaYoko(SimaKai), SimaCorner(SimaKai)
 
                 KeepTate = Tate
                 KeepYoko = Yoko
@@ -431,6 +432,9 @@ Partial Public Class FormSikakuana
             End If
 
         Catch ex As Exception
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
             MsgBox(ex.Message)
         End Try
 
