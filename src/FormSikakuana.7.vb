@@ -465,6 +465,7 @@ Partial Public Class FormSikakuana
             Next
             cir.Close()
             Dim cx As System.IO.StreamWriter = New System.IO.StreamWriter(Curdr & "\ShikakuData.ini")
+            Try
             ' Xv, Yv, Zv and Av are overwritten here, so their values from the last generated
             ' pocket are lost on close.
             Num2 = DataGridView1.RowCount
@@ -483,7 +484,9 @@ Partial Public Class FormSikakuana
                 ' the four values on each line.
                 cx.WriteLine(CStr(Xv) & " " & CStr(Yv) & " " & CStr(Zv) & " " & CStr(Av))
             Next
-            cx.Close()
+            Finally
+                cx.Close()
+            End Try
         Catch ex As Exception
             If English = True Then
                 MsgBox(Curdr & "Shikaku.ini or ShikakuData.ini file is can't Write." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Error!")
