@@ -16,7 +16,7 @@ Partial Public Class FormSikakuana
             Dim lp As Integer
             '初期値設定'
             If File.Exists(Curdr + "\Shikaku.ini") Then   '共通設定ファイル'
-                Dim myStream As New StreamReader(Curdr + "\Shikaku.ini")
+                Using myStream As New StreamReader(Curdr + "\Shikaku.ini")
 
                 '共通設定ファイル読込'
                 txtDia.Text = myStream.ReadLine
@@ -125,11 +125,12 @@ Partial Public Class FormSikakuana
                 Next
 
                 myStream.Close()
+                End Using
             End If
             ' If this file is missing, the depth table stays empty.
             If File.Exists(Curdr + "\ShikakuData.ini") Then   '個別設定ファイル'
 
-                Dim myStream1 As New StreamReader(Curdr + "\ShikakuData.ini")
+                Using myStream1 As New StreamReader(Curdr + "\ShikakuData.ini")
                 Dim mySTR1 As String
                 Dim mySTR2() As String
                 'DataGridViewへ追加'
@@ -154,6 +155,7 @@ Partial Public Class FormSikakuana
                     lp = lp + 1
                 Loop
                 myStream1.Close()
+                End Using
             End If
             ' English labels are applied only after both files have been read without error.
             If English = True Then
@@ -250,7 +252,7 @@ Partial Public Class FormSikakuana
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click
         Dim Result As Boolean
         ' Created before the checks, but shown only when every check passes.
-        Dim FormGraph As New FormGraphCircle   'FormGraphインスタンス化'
+        Using FormGraph As New FormGraphCircle   'FormGraphインスタンス化'
 
         '文法チェック'
         Result = analysis(0)
@@ -282,6 +284,7 @@ Partial Public Class FormSikakuana
             ' Shown modally, so the form stays blocked until the graph window closes.
             FormGraph.ShowDialog()  'フォームを表示'
         End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -290,7 +293,7 @@ Partial Public Class FormSikakuana
     ''' </summary>
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click
         Dim Result As Boolean
-        Dim FormGraph As New FormGraphCircle    'FormGraphインスタンス化'
+        Using FormGraph As New FormGraphCircle    'FormGraphインスタンス化'
 
         '文法チェック'
         Result = analysis(0)
@@ -320,6 +323,7 @@ Partial Public Class FormSikakuana
 
             FormGraph.ShowDialog()  'フォームを表示'
         End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -327,7 +331,7 @@ Partial Public Class FormSikakuana
     ''' </summary>
     Private Sub btnKakunin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKakunin.Click
         Dim Result As Boolean
-        Dim FormGraph As New FormGraphCircle    'FormGraphインスタンス化'
+        Using FormGraph As New FormGraphCircle    'FormGraphインスタンス化'
 
         '文法チェック'
         Result = analysis(0)
@@ -357,6 +361,7 @@ Partial Public Class FormSikakuana
 
             FormGraph.ShowDialog()  'フォームを表示'
         End If
+        End Using
     End Sub
 
 End Class
