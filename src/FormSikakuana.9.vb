@@ -11,6 +11,7 @@ Partial Public Class FormSikakuana
 
       ' File9 is overwritten on each call and ends with the -9999 record written after the loop.
       Ssw = New System.IO.StreamWriter(Curdr & "\File9")
+      Try
       Area1.clear()
 
       For i = 0 To Num - 1
@@ -108,7 +109,9 @@ Partial Public Class FormSikakuana
       Next
 
       Ssw.WriteLine("-9999")
-      Ssw.Close()
+      Finally
+         Ssw.Close()
+      End Try
    End Sub
    Private Sub btnInputZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputZ.Click
       Dim i As Integer = 0
@@ -126,7 +129,15 @@ Partial Public Class FormSikakuana
          End If
       End If
 
-      ' The text is converted to Double implicitly, so non-numeric text raises an exception here.
+      If (TextZ.Text <> "" And Not IsNumeric(TextZ.Text)) Or (TextA.Text <> "" And Not IsNumeric(TextA.Text)) Then
+         If English = True Then
+            MsgBox("Input a number.", MsgBoxStyle.OkOnly, "Error!")
+         Else
+            MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+         End If
+         Exit Sub
+      End If
+      ' The text is converted to Double implicitly once it is known to be numeric.
       If TextZ.Text <> "" Then InputZ = TextZ.Text
       If TextA.Text <> "" Then InputA = TextA.Text
 
@@ -175,6 +186,7 @@ Partial Public Class FormSikakuana
       Dim TextFileName As String
       Dim StrNCLine As String
       Dim Kosu As Integer
+      Dim Kosu0 As Integer
       Dim xy(4) As Double
       Dim Unit As Double
 
@@ -207,9 +219,10 @@ Partial Public Class FormSikakuana
          End If
 
          Ssr = New System.IO.StreamReader(TextFileName)
-         ' Kosu is both the next row index written and the count shown at the end. A grid holding
-         ' one row starts it at 0.
+         ' Kosu is the next row index written, and Kosu - Kosu0 is the count shown at the end. A
+         ' grid holding one row starts it at 0.
          Kosu = DataGridView1.RowCount - 1
+         Kosu0 = Kosu
          Do
 
             StrNCLine = Ssr.ReadLine()
@@ -234,14 +247,14 @@ Partial Public Class FormSikakuana
          Ssr.Close()
 
          If English = True Then
-            MsgBox(Kosu & " lines are read.")
+            MsgBox((Kosu - Kosu0) & " lines are read.")
          Else
-            MsgBox(Kosu & " 件読み込みました。")
+            MsgBox((Kosu - Kosu0) & " 件読み込みました。")
          End If
 
       Catch ex As Exception
          MsgBox(ex.Message)
-         Ssr.Close()
+         If Ssr IsNot Nothing Then Ssr.Close()
       End Try
 
    End Sub
