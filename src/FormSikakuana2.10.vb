@@ -22,7 +22,7 @@ Partial Public Class FormSikakuana2
             If File.Exists(Curdr + "\Shikaku2.ini") = True Then
                 ' The file is read strictly by position: each ReadLine takes the next line, so
                 ' adding, removing or moving a field shifts every later value.
-                Dim Sr As New System.IO.StreamReader(Curdr + "\Shikaku2.ini")
+                Using Sr As New System.IO.StreamReader(Curdr + "\Shikaku2.ini")
                 txtDia.Text = Sr.ReadLine
                 txtD.Text = Sr.ReadLine
                 txtPitch.Text = Sr.ReadLine
@@ -99,10 +99,11 @@ Partial Public Class FormSikakuana2
                     DwellStr(intCount) = Sr.ReadLine
                 Next
                 Sr.Close()
+                End Using
             End If
 
             If File.Exists(Curdr + "\ShikakuData2.ini") = True Then
-                Dim Sr As New System.IO.StreamReader(Curdr + "\ShikakuData2.ini")
+                Using Sr As New System.IO.StreamReader(Curdr + "\ShikakuData2.ini")
                 'データの格納
                 Dim strData As String
                 Dim strArrayData() As String
@@ -136,6 +137,7 @@ Partial Public Class FormSikakuana2
                     j += 1
                 Loop
                 Sr.Close()
+                End Using
             End If
 
             ' Translation runs last inside the Try, so any read error above leaves the labels in
@@ -244,6 +246,7 @@ Partial Public Class FormSikakuana2
                 End If
             Else
                 Fg.ShowDialog()
+                Fg.Dispose()
             End If
         End If
     End Sub
@@ -273,6 +276,7 @@ Partial Public Class FormSikakuana2
                 End If
             Else
                 Fg.ShowDialog()
+                Fg.Dispose()
             End If
         End If
     End Sub
@@ -304,6 +308,7 @@ Partial Public Class FormSikakuana2
                 End If
             Else
                 Fg.ShowDialog()
+                Fg.Dispose()
             End If
         End If
     End Sub
