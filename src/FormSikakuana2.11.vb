@@ -7,6 +7,7 @@ Partial Public Class FormSikakuana2
         ' the last btnInputZ count. The single -9999 line after the loop ends the file, so with
         ' Num = 0 the file holds only that line.
         Ssw = New System.IO.StreamWriter(Curdr + "\File9")
+        Try
 
         Area1.clear()
 
@@ -106,7 +107,9 @@ Partial Public Class FormSikakuana2
             Ssw.WriteLine(Xv + cnt5(1) & " " & Yv + cnt5(2) & " " & CornerR & " " & 3 & " " & Xv + xy9(1) & " " & Yv + xy9(2) & " " & Zy & " " & Xv + xy10(1) & " " & Yv + xy10(2) & " " & Zy)
         Next
         Ssw.WriteLine("-9999")
-        Ssw.Close()
+        Finally
+            Ssw.Close()
+        End Try
     End Sub
 
     Private Sub btnInputZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputZ.Click
@@ -123,6 +126,16 @@ Partial Public Class FormSikakuana2
             End If
             Exit Sub
         End If
+        For Each t As TextBox In New TextBox() {TextZ, TextA, TextW, TextH, textCR, TextR, TextF}
+            If t.Text <> "" And Not IsNumeric(t.Text) Then
+                If English = True Then
+                    MsgBox("Input a number.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Exit Sub
+            End If
+        Next
 
         Num = 0
         ' Counting stops at the first row where X, Y, Z, W and H are all zero. An empty new row
@@ -168,8 +181,7 @@ Partial Public Class FormSikakuana2
         End If
 
         ' Only the first Num rows are overwritten, and an empty box leaves its column as it is.
-        ' TextR fills column 7 (read as Ev), not the corner radius, which comes from textCR. Text
-        ' that is not a number throws InvalidCastException when assigned to Sv.
+        ' TextR fills column 7 (read as Ev), not the corner radius, which comes from textCR.
         For Ss = 0 To Num - 1
             If TextZ.Text <> "" Then
                 Sv = TextZ.Text
