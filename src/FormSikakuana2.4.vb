@@ -16,8 +16,8 @@ Partial Public Class FormSikakuana2
         Dim xxx As Double
         Dim yyy As Double
         Dim rrr As Double
-        ' These arrays index up to 20 only; a K above 20 throws IndexOutOfRangeException, and the
-        ' Catch below ends the run.
+        ' These arrays start with room for 20 entries and are resized to K for each stepped
+        ' pocket.
         Dim S5() As Double = New Double(20) {}
         Dim S6() As Double = New Double(20) {}
         Dim S7() As Double = New Double(20) {}
@@ -169,6 +169,7 @@ Partial Public Class FormSikakuana2
                     ' One more entry is added for the full-size contour at index K, so K is always
                     ' at least 2 from here on.
                     K = K + 1
+                    ReDim S5(K), S6(K), S7(K)
 
                     yyy = Tate
                     xxx = Yoko
@@ -366,6 +367,7 @@ Partial Public Class FormSikakuana2
                         DT = dx / K
                     End If
                     K = K + 1
+                    ReDim S5(K), S6(K), S7(K)
 
                     yyy = Tate
                     xxx = Yoko
@@ -557,6 +559,7 @@ Partial Public Class FormSikakuana2
                         DT = dx / K
                     End If
                     K = K + 1
+                    ReDim S5(K), S6(K), S7(K)
 
                     yyy = Tate
                     xxx = Yoko
@@ -658,6 +661,9 @@ Partial Public Class FormSikakuana2
         Catch ex As Exception
             ' Any exception ends the whole run here. Files after the one that failed are not
             ' written, and no finished message appears.
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
             MsgBox(ex.Message)
         End Try
 
