@@ -500,6 +500,7 @@ Partial Public Class FormSikakuana2
             sw.Close()
 
             sw = New System.IO.StreamWriter(Curdr + "\ShikakuData2.ini")
+            Try
             ' Rows are saved until the first one whose X, Y, Z, W and H are all zero. A, R, E and
             ' F are not tested, and every row after that one is dropped.
             Num2 = DataGridView1.RowCount
@@ -523,7 +524,9 @@ Partial Public Class FormSikakuana2
 
 
             Next
-            sw.Close()
+            Finally
+                sw.Close()
+            End Try
 
         Catch ex As Exception
             If English = True Then
