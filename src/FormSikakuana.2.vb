@@ -19,6 +19,19 @@ Partial Public Class FormSikakuana
             Return False
         End If
 
+        For Each t As TextBox In New TextBox() {txtZrapid, txtRr, txtRH, txtFH, txtZFchange, _
+            txtYoko, txtTate, txtCornerR, txtDia, txtD, txtFeed, txtSpeed, txtPitch, txtD2, _
+            txtFeed2, txtSpeed2, txtKaisu}
+            If Not IsNumeric(t.Text) Then
+                If English = True Then
+                    MsgBox("Input a number.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+        Next
+
         CutterD = txtDia.Text
         If CutterD <= 0 Then
             If English = True Then
