@@ -42,8 +42,9 @@ Partial Public Class FormSikakuana2
 
             ' i starts at RowCount - 1 so it names the row that Rows.Add appends, assuming the
             ' grid's last row is the new-row line. Loaded rows follow any rows already in the
-            ' grid, so the count shown at the end includes those rows.
+            ' grid, and the count shown at the end is i - i0, the rows just read.
             Dim i As Integer = DataGridView1.RowCount - 1
+            Dim i0 As Integer = i
             Do
                 'ファイルの読み込み
                 data = Ssr.ReadLine()
@@ -74,13 +75,13 @@ Partial Public Class FormSikakuana2
             'ファイルを閉じる
             Ssr.Close()
             If CommonModule.English Then
-                MsgBox(CStr(i) & " lines are read.")
+                MsgBox(CStr(i - i0) & " lines are read.")
             Else
-                MsgBox(CStr(i) & " 件読み込みました。")
+                MsgBox(CStr(i - i0) & " 件読み込みました。")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
 
     End Sub
@@ -191,6 +192,7 @@ Partial Public Class FormSikakuana2
             End If
             Frm.LblFile.Text = txtFile.Text
             Frm.ShowDialog()
+            Frm.Dispose()
         End If
     End Sub
 
@@ -218,11 +220,12 @@ Partial Public Class FormSikakuana2
             End If
             Frm.LblFile.Text = txtFile2.Text
             Frm.ShowDialog()
+            Frm.Dispose()
         End If
     End Sub
 
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
-        Dim objReader As System.IO.StreamWriter
+        Dim objReader As System.IO.StreamWriter = Nothing
 
         Try
             SaveFileDialog1.FileName = "ShikakuData2"
@@ -267,6 +270,7 @@ Partial Public Class FormSikakuana2
             'ファイルを閉じる
             objReader.Close()
         Catch ex As Exception
+            If objReader IsNot Nothing Then objReader.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -274,6 +278,7 @@ Partial Public Class FormSikakuana2
     Private Sub BtnSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSet.Click
         Dim Frm As New FormDeepSet
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     ''' <summary>
