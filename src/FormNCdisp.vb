@@ -52,6 +52,7 @@ Public Class FormNCdisp
         Next
         NcMoves = all
         FormGraph.ShowDialog()
+        FormGraph.Dispose()
     End Sub
 
 End Class
