@@ -150,6 +150,18 @@ Public Class LcharacterTests
             Assert.Equal({"データは 2 行です。", "ファイル名が既に存在します。上書きしますか？", "完了！"}, Modal.Messages(seen))
             Assert.Equal(3, seen.Count)
             Assert.Equal({"(WIDTH 14.000  LENGTH 30.000  CORNER 6.000 R)"}, NcFile("r.nc").Where(Function(l) l.StartsWith("(WIDTH ")))
+            ' A side of 1.5 x the tool with steps up to the tool is one pass, which finishes each row
+            ' and retracts as a slot without island does.
+            f.txtYoko.Text = "40" : f.txtTate.Text = "15"
+            seen = Modal.Run(Sub() f.btnExe.PerformClick(),
+                             Sub(d)
+                                 Dim k = CType(d, Dialog4kaku)
+                                 k.RbtnAll.Checked = True : k.RBtnCutAll.Checked = True
+                                 k.txt1stHaba.Text = "10" : k.txtStdHaba.Text = "6" : k.txtMaxHaba.Text = "10"
+                                 k.OK_Button.PerformClick()
+                             End Sub)
+            Assert.Equal("完了！", Modal.Messages(seen).Last())
+            Assert.Equal(2, NcFile("f.nc").Count(Function(l) l = "G00Z50.000"))
         End Using
     End Sub
 
@@ -264,6 +276,8 @@ Public Class LcharacterTests
                                                       w.Close()
                                                   End Sub)
             Next
+            f.txtDia.Text = "ten"
+            Assert.Equal({"数値を入力してください。"}, Modal.Messages(Modal.Run(Sub() f.BtnTimeA.PerformClick())))
         End Using
         Assert.Equal({"r.nc", "f.nc", "0:01:00"}, {shown(0), shown(2), shown(3)})
         Assert.NotEqual("0:00:00", shown(1))

@@ -124,6 +124,8 @@ Public Class MainWindowTests
             t.Join()
             Assert.Equal({"すでにアプリケーションが起動しています。"}, Modal.Messages(seen))
             Assert.True(closed)
+            ' The second copy leaves Parameter.ini to the first.
+            Assert.False(File.Exists(Ini("Parameter.ini")))
             Assert.True(first.Visible)
             Modal.Run(Sub() first.Close())
         End Using

@@ -151,7 +151,27 @@ Public Class SikakuanaTests
             Dim r = File.ReadAllLines(Nc("r.nc"))
             Assert.Contains("(WIDTH 31.000  LENGTH 21.000  CORNER 5.000 R)", r)
             Assert.Contains("(WIDTH 22.000  LENGTH 12.000  CORNER 5.000 R)", r)
+            ' 144 mm from the wall to the island in steps of 1 mm: far more than 20 rings.
+            f.txtYoko.Text = "400" : f.txtTate.Text = "300"
+            seen = Modal.Run(Sub() f.btnExe.PerformClick(),
+                             Sub(d)
+                                 CType(d, Dialog4kaku).txtStdHaba.Text = "1"
+                                 CType(d, Dialog4kaku).txtMaxHaba.Text = "2"
+                                 CType(d, Dialog4kaku).OK_Button.PerformClick()
+                             End Sub)
+            Assert.Equal("完了！", Modal.Messages(seen).Last())
+            r = File.ReadAllLines(Nc("r.nc"))
+            Assert.Equal(2 * 145, r.Count(Function(l) l.StartsWith("(WIDTH ")) - 1)
+            Assert.Contains("(WIDTH 112.000  LENGTH 12.000  CORNER 4.000 R)", r)
             Modal.Run(Sub() f.Close())
+        End Using
+        ' A width that is not a number keeps the dialog open with a message.
+        Using k As New Dialog4kaku
+            Modal.Run(Sub() k.Show())
+            k.RbtnAll.Checked = True
+            k.txt1stHaba.Text = "a"
+            Assert.Equal({"幅には数値を入力して下さい。"}, Modal.Messages(Modal.Run(Sub() k.OK_Button.PerformClick())))
+            Assert.True(k.Visible)
         End Using
     End Sub
 
