@@ -1,4 +1,4 @@
-''' <summary>The deep cut cycle of RECTANGLE and RECTANGLE2 (W12) with FormDeepSet.</summary>
+''' <summary>The deep cut cycle of RECTANGLE and RECTANGLE2 with FormDeepSet.</summary>
 Public Class DeepCutTests
     Implements IDisposable
 

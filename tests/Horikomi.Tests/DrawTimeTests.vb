@@ -1,4 +1,4 @@
-''' <summary>Drawing and timing an NC file (W4, W5 on RECTANGLE, M8), and the block reader they share.</summary>
+''' <summary>Drawing and timing an NC file (the RECTANGLE draw and time buttons, Display NC data), and the block reader they share.</summary>
 Public Class DrawTimeTests
     Implements IDisposable
 

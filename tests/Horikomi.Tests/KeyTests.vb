@@ -1,4 +1,4 @@
-''' <summary>The KEYWAY window's jobs (FormKey, W1 to W11).</summary>
+''' <summary>The KEYWAY window's jobs (FormKey).</summary>
 Public Class KeyTests
     Implements IDisposable
 
@@ -38,7 +38,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W1_ClosingSavesAndOpeningRestoresWithEnglishCaptions()
+    Public Sub ClosingSavesAndOpeningRestoresWithEnglishCaptions()
         Dim f = Open()
         Fill(f)
         f.rbnLeft.Checked = True
@@ -79,7 +79,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W3_StartWritesTheThreeFilesFollowingTheSizes()
+    Public Sub StartWritesTheThreeFilesFollowingTheSizes()
         Dim f = Open()
         Fill(f)
         Assert.Equal({"データは 2 行です。", "完了！"}, Modal.Messages(Modal.Run(Sub() f.btnExe.PerformClick())))
@@ -133,7 +133,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W2_FolderButtonPutsTheChosenFolder()
+    Public Sub FolderButtonPutsTheChosenFolder()
         Dim f = Open()
         Modal.Run(Sub() f.btnSelect.PerformClick(), Modal.ChooseFolder(f.FolderBrowserDialog1, Dir))
         Assert.Equal(Dir, f.txtDir.Text)
@@ -141,7 +141,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W6_ReadFillsTheGridFromNumbersOrNcWordsWithTheUnit()
+    Public Sub ReadFillsTheGridFromNumbersOrNcWordsWithTheUnit()
         Dim f = Open()
         Dim data = Path.Combine(Dir, "d.txt")
         File.WriteAllLines(data, {"1000 2000 -100 0", "", "(COMMENT)", "1.5 2.5 -2. 90."})
@@ -157,7 +157,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W7_WriteGivesAFileThatReadsBackTheSame()
+    Public Sub WriteGivesAFileThatReadsBackTheSame()
         Dim f = Open()
         Fill(f)
         f.DataGridView1(0, 0).Value = 12.5
@@ -172,7 +172,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W8_InputPutsZAndAIntoEveryRow()
+    Public Sub InputPutsZAndAIntoEveryRow()
         Dim f = Open()
         Fill(f)
         Assert.Equal({"入力する値がありません。"}, Modal.Messages(Modal.Run(Sub() f.btnInputZ.PerformClick())))
@@ -186,7 +186,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W9_InsertPutsARowAboveAndClearEmpties()
+    Public Sub InsertPutsARowAboveAndClearEmpties()
         Dim f = Open()
         Fill(f)
         f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
@@ -198,7 +198,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W10_EditButtonsStartTheEditorWithTheFile()
+    Public Sub EditButtonsStartTheEditorWithTheFile()
         Dim editor = UseEditor
         Dim args = Path.Combine(Dir, "args.txt")
         UseEditor = FakeEditor(Dir)
@@ -221,7 +221,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W11_CancelClosesAndSaves()
+    Public Sub CancelClosesAndSaves()
         Dim f = Open()
         Modal.Run(Sub() f.btnCancel.PerformClick())
         Assert.True(f.IsDisposed)
@@ -229,7 +229,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W4_DrawButtonsShowTheFilesWithTheOutline()
+    Public Sub DrawButtonsShowTheFilesWithTheOutline()
         Dim f = Open()
         Fill(f)
         Assert.Equal({"荒取りファイル名が存在しません。"}, Modal.Messages(Modal.Run(Sub() f.BtnDisp.PerformClick())))
@@ -249,7 +249,7 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub W5_TimeButtonsShowTheTimeOfTheirFiles()
+    Public Sub TimeButtonsShowTheTimeOfTheirFiles()
         Dim f = Open()
         Fill(f)
         Assert.Equal({"仕上ＮＣファイル名が存在しません。"}, Modal.Messages(Modal.Run(Sub() f.BtnTimeS.PerformClick())))

@@ -1,4 +1,4 @@
-''' <summary>The L SLOT window's jobs (W1 to W11).</summary>
+''' <summary>The L SLOT window's jobs.</summary>
 Public Class LcharacterTests
     Implements IDisposable
 

@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Threading
 
-''' <summary>The main window's own jobs (M1 to M7).</summary>
+''' <summary>The main window's own jobs.</summary>
 Public Class MainWindowTests
     Implements IDisposable
 

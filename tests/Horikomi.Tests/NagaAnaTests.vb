@@ -1,4 +1,4 @@
-''' <summary>The LONG HOLE window's jobs (W1 to W3, W6 to W11), through the real FormNagaAna.</summary>
+''' <summary>The LONG HOLE window's jobs, through the real FormNagaAna.</summary>
 Public Class NagaAnaTests
     Implements IDisposable
 

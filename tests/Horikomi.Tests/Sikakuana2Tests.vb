@@ -1,4 +1,4 @@
-''' <summary>The RECTANGLE2 window (FormSikakuana2): jobs W1 to W11 (W12 is in DeepCutTests).</summary>
+''' <summary>The RECTANGLE2 window (FormSikakuana2): its jobs (the deep cut cycle is in DeepCutTests).</summary>
 Public Class Sikakuana2Tests
     Implements IDisposable
 
@@ -38,7 +38,7 @@ Public Class Sikakuana2Tests
         Return f
     End Function
 
-    ' W1: closing saves Shikaku2.ini and ShikakuData2.ini; the next opening restores them, in English.
+    ' Closing saves Shikaku2.ini and ShikakuData2.ini; the next opening restores them, in English.
     <Fact>
     Public Sub ClosingSavesAndOpeningRestoresInEnglish()
         Dim f = Open(Row1, Row2)
@@ -63,7 +63,7 @@ Public Class Sikakuana2Tests
         Close(g)
     End Sub
 
-    ' W2: the folder button puts the chosen folder into the folder box.
+    ' The folder button puts the chosen folder into the folder box.
     <Fact>
     Public Sub FolderButtonChoosesTheFolder()
         Dim f = Open()
@@ -73,7 +73,7 @@ Public Class Sikakuana2Tests
         Close(f)
     End Sub
 
-    ' W3: Start writes the three files, one block per row, with the entered tool, feeds, speeds
+    ' Start writes the three files, one block per row, with the entered tool, feeds, speeds
     ' and sizes; the pocket is centred on X Y, W along X, H along Y, and A turns it.
     <Fact>
     Public Sub StartWritesRoughingFinishingAndCheckFiles()
@@ -114,7 +114,7 @@ Public Class Sikakuana2Tests
         Next
     End Sub
 
-    ' W3: each wrong entry gets its own message, and nothing is written.
+    ' Each wrong entry gets its own message, and nothing is written.
     <Fact>
     Public Sub StartChecksEachEntryAndWritesNothingOnAWrongOne()
         Dim cases As New Dictionary(Of String, Action(Of FormSikakuana2)) From {
@@ -148,7 +148,7 @@ Public Class Sikakuana2Tests
         Assert.Empty(Directory.GetFiles(Dir))
     End Sub
 
-    ' W3 with "All" in the island dialog (a width outside its rule keeps it open with its
+    ' Start with "All" in the island dialog (a width outside its rule keeps it open with its
     ' message), started at the left corner, helical: the pocket is cut in contours from the
     ' island out, each from the left corner, the last one the full pocket.
     <Fact>
@@ -183,7 +183,7 @@ Public Class Sikakuana2Tests
         Assert.Contains("G01G41X-2.172Y33.828D1", r)
     End Sub
 
-    ' W6: "Others" reads plain numbers, "NC Data" the address words, scaling only numbers
+    ' "Others" reads plain numbers, "NC Data" the address words, scaling only numbers
     ' without a decimal point; blank, comment and other lines are skipped.
     <Fact>
     Public Sub ReadFillsTheGridFromPlainNumbersOrNcWords()
@@ -202,7 +202,7 @@ Public Class Sikakuana2Tests
         Close(f)
     End Sub
 
-    ' W7: the grid written to a file reads back the same.
+    ' The grid written to a file reads back the same.
     <Fact>
     Public Sub WriteGivesAFileThatReadsBackTheSame()
         Dim data = Path.Combine(Dir, "data.txt")
@@ -216,7 +216,7 @@ Public Class Sikakuana2Tests
         Close(f)
     End Sub
 
-    ' W8: the entered Z and A go into every row; with every box empty there is no value.
+    ' The entered Z and A go into every row; with every box empty there is no value.
     <Fact>
     Public Sub InputPutsZAndAIntoEveryRow()
         Dim f = Open(Row1, Row2)
@@ -227,7 +227,7 @@ Public Class Sikakuana2Tests
         Close(f)
     End Sub
 
-    ' W9: Insert puts a row above the current one; Clear empties the grid.
+    ' Insert puts a row above the current one; Clear empties the grid.
     <Fact>
     Public Sub InsertAddsARowAboveAndClearEmpties()
         Dim f = Open(Row1, Row2)
@@ -239,7 +239,7 @@ Public Class Sikakuana2Tests
         Close(f)
     End Sub
 
-    ' W10: each Edit button starts the editor set in Parameter with its file's path.
+    ' Each Edit button starts the editor set in Parameter with its file's path.
     <Fact>
     Public Sub EditButtonsStartTheEditorWithTheFile()
         Dim args = Path.Combine(Dir, "args.txt")
@@ -256,7 +256,7 @@ Public Class Sikakuana2Tests
         End Try
     End Sub
 
-    ' W11: Cancel closes the window (saving its entries).
+    ' Cancel closes the window (saving its entries).
     <Fact>
     Public Sub CancelClosesTheWindow()
         Dim f = Open(Row1)
@@ -265,7 +265,7 @@ Public Class Sikakuana2Tests
         Assert.Equal({Row1}, File.ReadAllLines(Path.Combine(Curdr, "ShikakuData2.ini")))
     End Sub
 
-    ' W4: after Start, each draw button shows its file in the graph window; a missing file and
+    ' After Start, each draw button shows its file in the graph window; a missing file and
     ' one that can't be drawn give their messages.
     <Fact>
     Public Sub DrawButtonsShowTheFilesInTheGraphWindow()
@@ -282,7 +282,7 @@ Public Class Sikakuana2Tests
         Close(f)
     End Sub
 
-    ' W5: the two time buttons show the time window for their files.
+    ' The two time buttons show the time window for their files.
     <Fact>
     Public Sub TimeButtonsShowTheTimeWindow()
         Dim f = Open(Row1, Row2)

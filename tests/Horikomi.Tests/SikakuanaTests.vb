@@ -1,4 +1,4 @@
-''' <summary>The RECTANGLE window (FormSikakuana): jobs W1 to W3, W6 to W11 and the island dialog D1.</summary>
+''' <summary>The RECTANGLE window (FormSikakuana): its jobs and the island dialog.</summary>
 Public Class SikakuanaTests
     Implements IDisposable
 
@@ -38,7 +38,7 @@ Public Class SikakuanaTests
     End Function
 
     <Fact>
-    Public Sub W1_ClosingSavesAndOpeningRestoresInEnglish()
+    Public Sub ClosingSavesAndOpeningRestoresInEnglish()
         Dim f = Open()
         Fill(f)
         Modal.Run(Sub() f.Close())
@@ -58,7 +58,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W2_FolderButtonFillsTheFolderBox()
+    Public Sub FolderButtonFillsTheFolderBox()
         Using f = Open()
             Modal.Run(Sub() f.btnSelect.PerformClick(), Modal.ChooseFolder(f.FolderBrowserDialog1, Dir))
             Assert.Equal(Dir, f.txtDir.Text)
@@ -67,7 +67,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W3_StartWritesRoughingFinishingAndCheckPerRow()
+    Public Sub StartWritesRoughingFinishingAndCheckPerRow()
         Using f = Open()
             Fill(f)
             Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), AddressOf OutsideOnly)
@@ -94,7 +94,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W3_BlankOrNegativeEntryGivesItsMessageAndWritesNothing()
+    Public Sub BlankOrNegativeEntryGivesItsMessageAndWritesNothing()
         Using f = Open()
             Fill(f)
             f.txtRH.Text = ""
@@ -111,7 +111,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W3_ExistingFileIsKeptWhenOverwriteIsCancelled()
+    Public Sub ExistingFileIsKeptWhenOverwriteIsCancelled()
         Using f = Open()
             Fill(f)
             File.WriteAllText(Nc("f.nc"), "old")
@@ -125,7 +125,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub D1_IslandDialogCancelStopsAndAllChecksTheWidth()
+    Public Sub IslandDialogCancelStopsAndAllChecksTheWidth()
         Using f = Open()
             Fill(f)
             Dim seen = Modal.Run(Sub() f.btnExe.PerformClick(), Sub(d) CType(d, Dialog4kaku).Cancel_Button.PerformClick())
@@ -177,7 +177,7 @@ Public Class SikakuanaTests
 
     ' The drawing and the roughing time after Start, and a bad file, are in DrawTimeTests.
     <Fact>
-    Public Sub W4_W5_DrawAndTimeButtonsNameTheMissingFileThenShowTheFinishingTime()
+    Public Sub DrawAndTimeButtonsNameTheMissingFileThenShowTheFinishingTime()
         Using f = Open()
             Fill(f)
             Dim missing As New List(Of String)
@@ -194,7 +194,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W6_ReadFillsTheGridFromNumbersOrNcWords()
+    Public Sub ReadFillsTheGridFromNumbersOrNcWords()
         Using f = Open()
             Dim plain = Nc("plain.txt"), words = Nc("words.nc")
             File.WriteAllLines(plain, {"1 2 3 4", "", "(comment)", "5 6.5 -7 0", "8 9 10 45"})
@@ -212,7 +212,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W7_WrittenGridReadsBackTheSame()
+    Public Sub WrittenGridReadsBackTheSame()
         Using f = Open()
             Fill(f)
             f.DataGridView1.Rows.Add(-2.5, 0.25, 3, 0)
@@ -228,7 +228,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W8_InputPutsZAndAIntoEveryRow()
+    Public Sub InputPutsZAndAIntoEveryRow()
         Using f = Open()
             Fill(f)
             f.TextZ.Text = "-2.5"
@@ -245,7 +245,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W9_InsertPutsARowAboveTheCurrentOneAndClearEmpties()
+    Public Sub InsertPutsARowAboveTheCurrentOneAndClearEmpties()
         Using f = Open()
             Fill(f)
             f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
@@ -258,7 +258,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W10_EditButtonsStartTheEditorWithTheFilePath()
+    Public Sub EditButtonsStartTheEditorWithTheFilePath()
         Dim log = Nc("args.txt")
         Dim keep = UseEditor
         UseEditor = FakeEditor(Dir)
@@ -280,7 +280,7 @@ Public Class SikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub W11_CancelClosesTheWindow()
+    Public Sub CancelClosesTheWindow()
         Dim f = Open()
         Modal.Run(Sub() f.btnCancel.PerformClick())
         Assert.True(f.IsDisposed)
