@@ -133,7 +133,7 @@ Partial Public Class FormLcharacter
     End Sub
 
     'データの書き込み
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormLcharacter_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Lines are written in a fixed order that the Load handler reads back one by one. Both
         ' sides must change together.
         Try
@@ -227,7 +227,7 @@ Partial Public Class FormLcharacter
     End Sub
 
     'データの読み込み
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormLcharacter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Curdr has to be set before any ini path is built from it.
         Curdr = Application.StartupPath

@@ -317,12 +317,12 @@ Partial Public Class FormKey
     End Sub
 
 
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormKey_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '設定をKeymizo.iniに、DataGridViewの内容をKeymizoData.iniに、テキストファイルとして書き出す
         Dim i As Integer
 
         Try
-            ' The line order here must match the read order in FormCirDown_Load exactly. The file
+            ' The line order here must match the read order in FormKey_Load exactly. The file
             ' has 18 text values, six mode flags, then the folder and three file names.
             Dim sw3 As New StreamWriter(Curdr & "\Keymizo.ini")
             sw3.WriteLine(txtDia.Text)
@@ -422,7 +422,7 @@ Partial Public Class FormKey
 
     End Sub
 
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormKey_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim i As Integer
         Dim row As String

@@ -124,7 +124,7 @@ Public Class FormMain
 
     End Sub
 
-    Private Sub btmSumitori_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSumitori.Click
+    Private Sub btnSumitori_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSumitori.Click
         Dim Form As New FormSumitori
         If UserRightCheck.UserCheckRight = True Then
             Form.ShowDialog()

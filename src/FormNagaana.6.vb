@@ -5,10 +5,10 @@ Partial Public Class FormNagaAna
 
     ''' <summary>
     ''' Settings go to two files in the start folder, and both are overwritten on every close.
-    ''' Nagaana.ini holds one value per line, and its order must match the reads in FormCirDown_Load
+    ''' Nagaana.ini holds one value per line, and its order must match the reads in FormNagaAna_Load
     ''' exactly. A new field must be added at the same place in both.
     ''' </summary>
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormNagaAna_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             '終了した時の処理
             Dim i As Integer
@@ -118,7 +118,7 @@ Partial Public Class FormNagaAna
         End Try
     End Sub
 
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormNagaAna_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Curdr is set before the Try because both file paths here and the save on closing depend
         ' on it.
         Curdr = Application.StartupPath

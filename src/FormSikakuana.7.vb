@@ -382,7 +382,7 @@ Partial Public Class FormSikakuana
         Me.Close()
     End Sub
 
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub FormSikakuana_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         Try
             ' The settings are read back by position, so adding, removing or reordering a line

@@ -6,7 +6,7 @@ Partial Public Class FormSikakuana
     ''' Settings are read by line position, not by key. Adding, removing or reordering a line in
     ''' Shikaku.ini shifts every value after it into the wrong control.
     ''' </summary>
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormSikakuana_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'サブディレクトリパスを作成'
         Curdr = Application.StartupPath
 

@@ -11,7 +11,7 @@ Partial Public Class FormSikakuana2
     ''' settings files are read inside one Try, so a failure in the first skips the shape rows and
     ''' the English labels.
     ''' </summary>
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormSikakuana2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim intCount As Integer
 
         ' The settings files are looked up next to the executable, not in the current working

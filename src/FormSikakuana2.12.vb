@@ -225,7 +225,7 @@ Partial Public Class FormSikakuana2
     End Sub
 
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
-        Dim objReader As System.IO.StreamWriter = Nothing
+        Dim objWriter As System.IO.StreamWriter = Nothing
 
         Try
             SaveFileDialog1.FileName = "ShikakuData2"
@@ -236,7 +236,7 @@ Partial Public Class FormSikakuana2
                 Exit Sub
             End If
 
-            objReader = New System.IO.StreamWriter(SaveFileDialog1.FileName)
+            objWriter = New System.IO.StreamWriter(SaveFileDialog1.FileName)
 
 
             ' Num2 is shared through CommonModule and holds the row count, including any blank
@@ -264,13 +264,13 @@ Partial Public Class FormSikakuana2
                 ' Each line holds nine space-separated values in grid column order, the same
                 ' layout the load button reads back. Numbers are formatted with the current
                 ' culture.
-                objReader.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av & " " & Wv & " " & Hv & " " & Rv & " " & Ev & " " & Fv)
+                objWriter.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av & " " & Wv & " " & Hv & " " & Rv & " " & Ev & " " & Fv)
 
             Next i
             'ファイルを閉じる
-            objReader.Close()
+            objWriter.Close()
         Catch ex As Exception
-            If objReader IsNot Nothing Then objReader.Close()
+            If objWriter IsNot Nothing Then objWriter.Close()
             MsgBox(ex.Message)
         End Try
     End Sub

@@ -427,7 +427,7 @@ Partial Public Class FormSikakuana2
         Me.Close()
     End Sub
 
-    Private Sub FormCirDown_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub FormSikakuana2_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             Dim ii As Integer
             ' Values are written one per line with no keys, so the order here is the file format.
