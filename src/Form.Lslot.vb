@@ -313,7 +313,7 @@ Partial Public Class FormLcharacter
                     End If
                     ' A line with fewer than four fields, or extra spaces, throws here. Rows
                     ' already loaded stay in the grid.
-                    st = Line.Split(CType(" ", Char))
+                    st = Line.Split(" "c)
                     DataGridView1.Rows.Add()
                     DataGridView1.Item(0, r).Value = CDbl(st(0))
                     DataGridView1.Item(1, r).Value = CDbl(st(1))

@@ -51,7 +51,7 @@ Partial Public Class FormNagaAna
 
         '切削直径
 
-        CutterD = CDbl(CStr(txtDia.Text))
+        CutterD = CDbl(txtDia.Text)
         If CutterD <= 0 Then
             If English Then
                 MsgBox("There is no Tool Diameter or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
@@ -63,7 +63,7 @@ Partial Public Class FormNagaAna
         End If
         CutR = CutterD / 2
         '切込ピッチ
-        Pitch = CDbl(CStr(txtPitch.Text))
+        Pitch = CDbl(txtPitch.Text)
         If Pitch <= 0 Then
             If English Then
                 MsgBox("Cutting Deep Rate is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
@@ -74,11 +74,11 @@ Partial Public Class FormNagaAna
             Exit Function
         End If
         '粗取りＤ
-        DNo = CInt(CStr(txtD.Text))
+        DNo = CInt(txtD.Text)
         '粗取り送り速度
-        Feed = CInt(CStr(txtFeed.Text))
+        Feed = CInt(txtFeed.Text)
         '粗取り回転数
-        Speed = CInt(CStr(txtSpeed.Text))
+        Speed = CInt(txtSpeed.Text)
         If DNo <= 0 Or Feed <= 0 Or Speed <= 0 Then
             If English Then
                 MsgBox("Offset D No. or Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
@@ -93,7 +93,7 @@ Partial Public Class FormNagaAna
         CutterD2 = CutterD
         LblDia2.Text = CutterD2
         CutR2 = CutterD2 / 2
-        Kaisu = CInt(CStr(txtKaisu.Text))
+        Kaisu = CInt(txtKaisu.Text)
         If Kaisu <= 0 Then
             If English Then
                 MsgBox("Cutting Times is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
@@ -104,11 +104,11 @@ Partial Public Class FormNagaAna
             Exit Function
         End If
         '仕上げＤ
-        DNo2 = CInt(CStr(txtD2.Text))
+        DNo2 = CInt(txtD2.Text)
         '仕上げ送り速度
-        Feed2 = CInt(CStr(txtFeed2.Text))
+        Feed2 = CInt(txtFeed2.Text)
         '仕上げ回転数
-        Speed2 = CInt(CStr(txtSpeed2.Text))
+        Speed2 = CInt(txtSpeed2.Text)
         If DNo2 <= 0 Or Feed2 <= 0 Or Speed2 <= 0 Then
             If English Then
                 MsgBox("Finish Offset D No. or Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
@@ -120,7 +120,7 @@ Partial Public Class FormNagaAna
         End If
 
         '早送り高さ　a0
-        RapidZ = CDbl(CStr(txtZrapid.Text))
+        RapidZ = CDbl(txtZrapid.Text)
         If RapidZ < 0 Then
             If English Then
                 MsgBox("Hight of Rapid Move is Minus Value.", MsgBoxStyle.OkOnly, "Error!")
@@ -131,7 +131,7 @@ Partial Public Class FormNagaAna
             Exit Function
         End If
         '切削送り高さ　c　　お知らせ
-        ZFchange = CDbl(CStr(txtZFchange.Text))
+        ZFchange = CDbl(txtZFchange.Text)
         If ZFchange < 0 Then
             If English Then
                 MsgBox("Cutting Feed Height is Minus Value.", MsgBoxStyle.OkOnly, "Error!")
@@ -142,7 +142,7 @@ Partial Public Class FormNagaAna
             Exit Function
         End If
         'マイナスＲ r
-        MinusRr = CDbl(CStr(txtRr.Text))
+        MinusRr = CDbl(txtRr.Text)
         If MinusRr < 0 Then
             If English Then
                 MsgBox("Deference between Corner R(Length/2) and Approach r (R-r) is Minus Value.", MsgBoxStyle.OkOnly, "Error!")
@@ -153,9 +153,9 @@ Partial Public Class FormNagaAna
             Exit Function
         End If
         '横幅　a1　W
-        Yoko = CDbl(CStr(txtYoko.Text))
+        Yoko = CDbl(txtYoko.Text)
         '縦幅　b1　L
-        Tate = CDbl(CStr(txtTate.Text))
+        Tate = CDbl(txtTate.Text)
         ' The slot ends are arcs of radius half the length. Tate 10 gives CornerR 5.
         CornerR = Tate / 2
         If Yoko <= 0 Or Tate <= 0 Then
@@ -179,9 +179,9 @@ Partial Public Class FormNagaAna
         End If
 
         '荒取り高さ
-        RoughH = CDbl(CStr(txtRH.Text))
+        RoughH = CDbl(txtRH.Text)
         '仕上げ高さ
-        FinishH = CDbl(CStr(txtFH.Text))
+        FinishH = CDbl(txtFH.Text)
 
         ' Only the rough height is checked. The finish height is taken as entered.
         If RoughH <= 0 Then
