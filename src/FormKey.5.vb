@@ -20,9 +20,9 @@ Partial Public Class FormKey
                             ByVal KaisuA As Integer, _
                             ByVal Zflag As Integer)
 
-        ' This is √2, so AprR / gousa puts a point 45° round the approach circle. For example,
+        ' This is √2, so AprR / Root2 puts a point 45° round the approach circle. For example,
         ' AprR = 4 gives B ≈ 2.828 on each axis.
-        Const gousa As Double = 1.41421356
+        Const Root2 As Double = 1.41421356
         Dim axis(6) As Integer
         Dim muki(6) As Double
         Dim i As Integer
@@ -65,7 +65,7 @@ Partial Public Class FormKey
             ' = 5 and yoko = 15.
             tate = TateA / 2.0
             yoko = YokoA / 2.0
-            B = AprR / gousa
+            B = AprR / Root2
             ' P1 lies on a circle of radius AprR centred at p8, 45° before its top point P3, so
             ' the lead-in arc ends at P3 on the slot edge.
             P1(1) = CornerA - yoko + B : P1(2) = tate - AprR + B
@@ -192,7 +192,7 @@ Partial Public Class FormKey
                            ByVal YokoA As Double, _
                            ByVal CornerA As Double)
 
-        Const gousa As Double = 1.41421356
+        Const Root2 As Double = 1.41421356
         Dim axis(6) As Integer
         Dim muki(6) As Double
         Dim tate As Double
@@ -224,7 +224,7 @@ Partial Public Class FormKey
 
             tate = TateA / 2.0
             yoko = YokoA / 2.0
-            B = AprR / gousa
+            B = AprR / Root2
             P1(1) = CornerA - yoko + B : P1(2) = tate - AprR + B
             Call gorot(P1)
             P2(1) = 0.0 : P2(2) = tate
