@@ -88,4 +88,22 @@ Public Module CommonModule
     ' The outline's extent, which the graph window is scaled to.
     Public Area1 As New ZukeiArea
 
+    ''' <summary>
+    ''' False, after the message "Input a number.", when one of the boxes holds text that is not a
+    ''' number. Empty boxes pass: the windows refuse those with their own message.
+    ''' </summary>
+    Public Function NumbersOnly(ByVal ParamArray boxes() As TextBox) As Boolean
+        For Each t As TextBox In boxes
+            If t.Text <> "" And Not IsNumeric(t.Text) Then
+                If English Then
+                    MsgBox("Input a number.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+        Next
+        Return True
+    End Function
+
 End Module

@@ -22,18 +22,9 @@ Partial Public Class FormKey
             Return False
         End If
 
-        For Each t As TextBox In New TextBox() {txtZrapid, txtRr, txtRH, txtFH, txtZFchange, _
-            txtYoko, txtTate, txtDia, txtD, txtFeed, txtSpeed, txtPitch, txtDia2, txtD2, _
-            txtFeed2, txtSpeed2, txtKaisu}
-            If Not IsNumeric(t.Text) Then
-                If English Then
-                    MsgBox("Input a number.", , "Error!")
-                Else
-                    MsgBox("数値を入力してください。", , "エラー！")
-                End If
-                Return False
-            End If
-        Next
+        If Not NumbersOnly(txtZrapid, txtRr, txtRH, txtFH, txtZFchange, txtYoko, txtTate, txtDia, _
+            txtD, txtFeed, txtSpeed, txtPitch, txtDia2, txtD2, txtFeed2, txtSpeed2, _
+            txtKaisu) Then Return False
 
         'エラーチェック　切削条件
         CutterD = txtDia.Text

@@ -20,18 +20,9 @@ Partial Public Class FormLcharacter
             Return False
         End If
 
-        For Each t As TextBox In New TextBox() {txtZrapid, txtRH, txtFH, txtZFchange, txtYoko, _
-            txtTate, txtCornerR, txtAppr, txtDia, txtD, txtFeed, txtSpeed, txtPitch, txtD2, _
-            txtFeed2, txtSpeed2, txtKaisu}
-            If Not IsNumeric(t.Text) Then
-                If English = True Then
-                    MsgBox("Input a number.", , "Error!")
-                Else
-                    MsgBox("数値を入力してください。", , "エラー！")
-                End If
-                Return False
-            End If
-        Next
+        If Not NumbersOnly(txtZrapid, txtRH, txtFH, txtZFchange, txtYoko, txtTate, txtCornerR, _
+            txtAppr, txtDia, txtD, txtFeed, txtSpeed, txtPitch, txtD2, txtFeed2, txtSpeed2, _
+            txtKaisu) Then Return False
 
         CutterD = CDbl(txtDia.Text)                              '工具の切削径
         If CutterD <= 0 Then

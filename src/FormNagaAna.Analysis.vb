@@ -35,19 +35,11 @@ Partial Public Class FormNagaAna
             Exit Function
         End If
 
-        For Each t As TextBox In New TextBox() {txtZrapid, txtRr, txtRH, txtFH, txtZFchange, _
-            txtYoko, txtTate, txtDia, txtD, txtFeed, txtSpeed, txtPitch, txtD2, txtFeed2, _
-            txtSpeed2, txtKaisu}
-            If Not IsNumeric(t.Text) Then
-                If English Then
-                    MsgBox("Input a number.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-                analysis = False
-                Exit Function
-            End If
-        Next
+        If Not NumbersOnly(txtZrapid, txtRr, txtRH, txtFH, txtZFchange, txtYoko, txtTate, txtDia, _
+            txtD, txtFeed, txtSpeed, txtPitch, txtD2, txtFeed2, txtSpeed2, txtKaisu) Then
+            analysis = False
+            Exit Function
+        End If
 
         '切削直径
 

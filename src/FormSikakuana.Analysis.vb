@@ -19,18 +19,9 @@ Partial Public Class FormSikakuana
             Return False
         End If
 
-        For Each t As TextBox In New TextBox() {txtZrapid, txtRr, txtRH, txtFH, txtZFchange, _
-            txtYoko, txtTate, txtCornerR, txtDia, txtD, txtFeed, txtSpeed, txtPitch, txtD2, _
-            txtFeed2, txtSpeed2, txtKaisu}
-            If Not IsNumeric(t.Text) Then
-                If English = True Then
-                    MsgBox("Input a number.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-                Return False
-            End If
-        Next
+        If Not NumbersOnly(txtZrapid, txtRr, txtRH, txtFH, txtZFchange, txtYoko, txtTate, _
+            txtCornerR, txtDia, txtD, txtFeed, txtSpeed, txtPitch, txtD2, txtFeed2, txtSpeed2, _
+            txtKaisu) Then Return False
 
         CutterD = txtDia.Text
         If CutterD <= 0 Then

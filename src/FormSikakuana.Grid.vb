@@ -129,14 +129,7 @@ Partial Public Class FormSikakuana
          End If
       End If
 
-      If (TextZ.Text <> "" And Not IsNumeric(TextZ.Text)) Or (TextA.Text <> "" And Not IsNumeric(TextA.Text)) Then
-         If English = True Then
-            MsgBox("Input a number.", MsgBoxStyle.OkOnly, "Error!")
-         Else
-            MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
-         End If
-         Exit Sub
-      End If
+      If Not NumbersOnly(TextZ, TextA) Then Exit Sub
       ' The text is converted to Double implicitly once it is known to be numeric.
       If TextZ.Text <> "" Then InputZ = TextZ.Text
       If TextA.Text <> "" Then InputA = TextA.Text

@@ -18,17 +18,8 @@ Partial Public Class FormSikakuana2
             Return False
         End If
 
-        For Each t As TextBox In New TextBox() {txtZrapid, txtRr, txtZFchange, txtDia, txtD, _
-            txtFeed, txtSpeed, txtPitch, txtD2, txtFeed2, txtSpeed2, txtKaisu}
-            If Not IsNumeric(t.Text) Then
-                If English Then
-                    MsgBox("Input a number.", , "Error!")
-                Else
-                    MsgBox("数値を入力してください。", , "エラー！")
-                End If
-                Return False
-            End If
-        Next
+        If Not NumbersOnly(txtZrapid, txtRr, txtZFchange, txtDia, txtD, txtFeed, txtSpeed, _
+            txtPitch, txtD2, txtFeed2, txtSpeed2, txtKaisu) Then Return False
 
         CutterD = CDbl(txtDia.Text)
         If CutterD <= 0 Then

@@ -126,16 +126,7 @@ Partial Public Class FormSikakuana2
             End If
             Exit Sub
         End If
-        For Each t As TextBox In New TextBox() {TextZ, TextA, TextW, TextH, textCR, TextR, TextF}
-            If t.Text <> "" And Not IsNumeric(t.Text) Then
-                If English = True Then
-                    MsgBox("Input a number.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-                Exit Sub
-            End If
-        Next
+        If Not NumbersOnly(TextZ, TextA, TextW, TextH, textCR, TextR, TextF) Then Exit Sub
 
         Num = 0
         ' Counting stops at the first row where X, Y, Z, W and H are all zero. An empty new row
